@@ -29,6 +29,10 @@ Partial Public Class Form1
     Dim XCO() As Double  '結晶出力応答
     Dim XCI() As Double  '結晶入力応答
     Dim XDI() As Double  '結晶入力変位
+    Dim XXI() As Double  '結晶入力
+    Dim XII() As Double  '結晶内部圧（電荷）
+    Dim XAI() As Double  'アンプ入力
+    Dim ExtFileLoaded As Boolean    '外部波形読込済み
 
     Dim LargeScalePitch As Integer
     Dim Old_Max As Double

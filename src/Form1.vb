@@ -152,7 +152,7 @@ Partial Public Class Form1
         LIN_LOG = "LINEAR"
         ' Only the first NN/2 bins are kept, since for a real input the upper half mirrors them.
         Call calcAbs(X, Y, F, NN / 2)
-        Call mdFFT.calcMaxMin(F, NN, Max, Min)
+        Call Functions1.calcMaxMin(F, NN, Max, Min)
         WorkMax = Math.Max(Math.Abs(Max), Math.Abs(Min))
 
         If CheckBox9.Checked = True Then
@@ -160,7 +160,7 @@ Partial Public Class Form1
             ' decades. A peak of 5 gives base 0.005 and plots at log10(1000)=3.
             Call calcLog10(F, NN / 2, WorkMax / 1000)
             LIN_LOG = "LOG"
-            Call mdFFT.calcMaxMin(F, NN, Max, Min)
+            Call Functions1.calcMaxMin(F, NN, Max, Min)
         End If
 
         If isDebug Then
@@ -242,13 +242,13 @@ Partial Public Class Form1
         End Select
         Call calcFFT(X, Y, NN, -1)
         Call calcAbs(X, Y, F, NN / 2)
-        Call mdFFT.calcMaxMin(F, NN, Max, Min)
+        Call Functions1.calcMaxMin(F, NN, Max, Min)
         WorkMax = Math.Max(Math.Abs(Max), Math.Abs(Min))
 
         If CheckBox9.Checked = True Then
             Call calcLog10(F, NN / 2, WorkMax / 1000)
             LIN_LOG = "LOG"
-            Call mdFFT.calcMaxMin(F, NN, Max, Min)
+            Call Functions1.calcMaxMin(F, NN, Max, Min)
         End If
 
         If isDebug Then

@@ -3,6 +3,19 @@ Option Explicit On
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
+    Public Sub New()
+        ' The Text assignments in InitializeComponent raise the TextChanged handlers, which return
+        ' while the flag is set; Form1_Load clears it.
+        bStartUpFlg = True
+        InitializeComponent()
+        XX = New Double(32767) {} : XCR = New Double(32767) {} : XIP = New Double(32767) {}
+        XOP = New Double(32767) {} : XDO = New Double(32767) {} : XCO = New Double(32767) {}
+        XCI = New Double(32767) {} : XDI = New Double(32767) {} : XXI = New Double(32767) {}
+        XII = New Double(32767) {} : XAI = New Double(32767) {} : XEXT = New Double(32767) {}
+        NoOfDataOfOneWave = 64
+        nnx = Val(TextBox26.Text)
+    End Sub
+
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim chkRet As MsgBoxResult   '　チェック結果をうける変数
         Dim ps() As System.Diagnostics.Process  '　実行中のアプリケーション配列

@@ -38,7 +38,7 @@ Module Functions1
 
         ww = 2 * Math.PI * f
         For n0 = 0 To N - 1
-            x(n0) = x(n0) + k * Math.Sin(ww * (n0 - 1) / N + phi)
+            x(n0) = x(n0) + k * Math.Sin(ww * n0 / N + phi)
         Next n0
 
     End Sub

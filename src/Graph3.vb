@@ -128,7 +128,7 @@ Public Class Graph3
     '箱を書く
     Public Sub DrawBox(ByVal x1 As Double, ByVal y1 As Double, ByVal x2 As Double, ByVal y2 As Double, ByVal cl As Color, ByVal wl As Integer)
         Call PCnv(x1, y1, x2, y2)
-        If xx1 > Lx1 And xx1 < Lx2 And yy1 > Ly2 And yy1 < Ly1 And xx2 > Lx1 And xx2 < Lx2 And yy2 > Ly2 And yy2 < Ly1 Then
+        If xx1 > Lx1 And xx1 < Lx2 And yy1 > Ly1 And yy1 < Ly2 And xx2 > Lx1 And xx2 < Lx2 And yy2 > Ly1 And yy2 < Ly2 Then
             MyPen.Color = cl
             MyPen.Width = wl
             g.DrawLine(MyPen, xx1, yy1, xx1, yy2)
@@ -154,7 +154,7 @@ Public Class Graph3
         MyBrush.Color = cl
         MyPen.Width = wl
         Call PCnv(x, y, 0, 0)
-        If xx1 > Lx1 And xx1 < Lx2 And yy1 > Ly2 And yy1 < Ly1 Then
+        If xx1 > Lx1 And xx1 < Lx2 And yy1 > Ly1 And yy1 < Ly2 Then
             g.DrawLine(MyPen, CInt(xOld), CInt(yOld), CInt(xx1), CInt(yy1))
             g.FillRectangle(MyBrush, CInt(xx1), CInt(yy1), 1, 1)
         End If
@@ -168,7 +168,7 @@ Public Class Graph3
         Call PCnv(x1, y1, x2, y2)
         MyPen.Color = cl
         MyPen.Width = wl
-        If xx1 > Lx1 And xx1 < Lx2 And yy1 > Ly2 And yy1 < Ly1 And xx2 > Lx1 And xx2 < Lx2 And yy2 > Ly2 And yy2 < Ly1 Then
+        If xx1 > Lx1 And xx1 < Lx2 And yy1 > Ly1 And yy1 < Ly2 And xx2 > Lx1 And xx2 < Lx2 And yy2 > Ly1 And yy2 < Ly2 Then
             g.DrawLine(MyPen, xx1, yy1, xx2, yy2)
         End If
         xOld = xx2
@@ -180,7 +180,7 @@ Public Class Graph3
         MyPen.Color = cl
         MyPen.Width = wl
         Call PCnv(x, y, 0, 0)
-        If xx1 > Lx1 And xx1 < Lx2 And yy1 > Ly2 And yy1 < Ly1 And xOld > Lx1 And xOld < Lx2 And yOld > Ly2 And yOld < Ly1 Then
+        If xx1 > Lx1 And xx1 < Lx2 And yy1 > Ly1 And yy1 < Ly2 And xOld > Lx1 And xOld < Lx2 And yOld > Ly1 And yOld < Ly2 Then
             g.DrawLine(MyPen, CInt(xOld), CInt(yOld), CInt(xx1), CInt(yy1))
         End If
         xOld = xx1

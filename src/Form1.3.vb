@@ -262,11 +262,11 @@ Partial Public Class Form1
             myD = myD + e.Delta / 12
             ' Integer division truncates to a multiple of 10, so 75 plus one notch is 85, stored
             ' as 80.
-            myD = CLng(myD) \ 10 * 10
+            myD = (CLng(myD) \ 10) * 10
         Else
             ' 12 / 10 is 1.2, so one notch is 100; one notch down from 999.999 gives 900.
             myD = myD + e.Delta / (12 / 10)
-            myD = CLng(myD) \ 100 * 100
+            myD = (CLng(myD) \ 100) * 100
         End If
         If myD < 0.001 Then                      ' 最小
             myD = 0.001
@@ -339,10 +339,10 @@ Partial Public Class Form1
             myD = CLng(myD)
         ElseIf Math.Abs(myD) <= 700 Then
             myD = myD + e.Delta / 12
-            myD = CLng(myD) \ 10 * 10
+            myD = (CLng(myD) \ 10) * 10
         Else
             myD = myD + e.Delta / (12 / 10)
-            myD = CLng(myD) \ 100 * 100
+            myD = (CLng(myD) \ 100) * 100
         End If
         If myD < 0.001 Then                      ' 最小
             myD = 0.001
@@ -506,10 +506,10 @@ Partial Public Class Form1
             myD = CLng(myD)
         ElseIf Math.Abs(myD) <= 300 Then
             myD = myD + e.Delta / 12
-            myD = CLng(myD) \ 10 * 10
+            myD = (CLng(myD) \ 10) * 10
         Else
             myD = myD + e.Delta / (12 / 10)
-            myD = CLng(myD) \ 100 * 100
+            myD = (CLng(myD) \ 100) * 100
         End If
 
         If myD < 0.01 Then                      ' 最小
@@ -593,10 +593,10 @@ Partial Public Class Form1
             myD = CLng(myD)
         ElseIf Math.Abs(myD) <= 700 Then
             myD = myD + e.Delta / 12
-            myD = CLng(myD) \ 10 * 10
+            myD = (CLng(myD) \ 10) * 10
         Else
             myD = myD + e.Delta / (12 / 10)
-            myD = CLng(myD) \ 100 * 100
+            myD = (CLng(myD) \ 100) * 100
         End If
         If myD < 0.00001 Then                      ' 最小
             myD = 0.00001
@@ -655,10 +655,10 @@ Partial Public Class Form1
             myD = CLng(myD)
         ElseIf Math.Abs(myD) <= 700 Then
             myD = myD + e.Delta / 12
-            myD = CLng(myD) \ 10 * 10
+            myD = (CLng(myD) \ 10) * 10
         Else
             myD = myD + e.Delta / (12 / 10)
-            myD = CLng(myD) \ 100 * 100
+            myD = (CLng(myD) \ 100) * 100
         End If
         If myD < 0.00001 Then                      ' 最小
             myD = 0.00001

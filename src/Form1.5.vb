@@ -18,25 +18,25 @@ Partial Public Class Form1
             TP = TP + e.Delta / (120.0# * 10000.0#)
             ' CLng rounds to the nearest whole step (halves to even), so typed values snap onto
             ' the step grid.
-            TP = CLng(10000.0# * TP) \ 1 * 0.0001
+            TP = (CLng(10000.0# * TP) \ 1) * 0.0001
         ElseIf Math.Abs(TP) <= 0.07 Then
             TP = TP + e.Delta / (120.0# * 1000.0#)
-            TP = CLng(1000.0# * TP) \ 1 * 0.001
+            TP = (CLng(1000.0# * TP) \ 1) * 0.001
         ElseIf Math.Abs(TP) <= 0.7 Then
             TP = TP + e.Delta / (120.0# * 100.0#)
-            TP = CLng(100.0# * TP) \ 1 * 0.01
+            TP = (CLng(100.0# * TP) \ 1) * 0.01
         ElseIf Math.Abs(TP) <= 7.0# Then
             TP = TP + e.Delta / (120.0# * 10.0#)
-            TP = CLng(10.0# * TP) \ 1 * 0.1
+            TP = (CLng(10.0# * TP) \ 1) * 0.1
         ElseIf Math.Abs(TP) <= 70.0# Then
             TP = TP + e.Delta / (120.0#)
             TP = CLng(TP) \ 1 * 1
         ElseIf Math.Abs(TP) <= 700 Then
             TP = TP + e.Delta / (12.0#)
-            TP = CLng(TP) \ 10 * 10
+            TP = (CLng(TP) \ 10) * 10
         Else
             TP = TP + e.Delta / (1.2#)
-            TP = CLng(TP) \ 100 * 100
+            TP = (CLng(TP) \ 100) * 100
         End If
         ' The limits here are 0.00001 to 200. Setting Text raises TextChanged, which applies its
         ' own 0.001 to 100000 limits and recalculates.
@@ -98,10 +98,10 @@ Partial Public Class Form1
             TP = CLng(TP) \ 1 * 1
         ElseIf Math.Abs(TP) <= 300 Then
             TP = TP + e.Delta / (12.0#)
-            TP = CLng(TP) \ 10 * 10
+            TP = (CLng(TP) \ 10) * 10
         Else
             TP = TP + e.Delta / (1.2#)
-            TP = CLng(TP) \ 100 * 100
+            TP = (CLng(TP) \ 100) * 100
         End If
         If TP < 0.0# Then TP = 0.0#
         If TP > 99.9 Then TP = 99.9
@@ -179,10 +179,10 @@ Partial Public Class Form1
             TP = CLng(TP) \ 1 * 1
         ElseIf Math.Abs(TP) <= 300 Then
             TP = TP + e.Delta / (12.0#)
-            TP = CLng(TP) \ 10 * 10
+            TP = (CLng(TP) \ 10) * 10
         Else
             TP = TP + e.Delta / (1.2#)
-            TP = CLng(TP) \ 100 * 100
+            TP = (CLng(TP) \ 100) * 100
         End If
         If TP < 0.0# Then TP = 0.0#
         TextBox25.Text = Format(TP, "0.0")
@@ -534,10 +534,10 @@ L0:
             TP = CLng(TP) \ 1 * 1
         ElseIf Math.Abs(TP) <= 300 Then
             TP = TP + e.Delta / (12.0#)
-            TP = CLng(TP) \ 10 * 10
+            TP = (CLng(TP) \ 10) * 10
         Else
             TP = TP + e.Delta / (1.2#)
-            TP = CLng(TP) \ 100 * 100
+            TP = (CLng(TP) \ 100) * 100
         End If
         If TP < 1 Then TP = 1.0#
         If TP > 100 Then TP = 100.0#

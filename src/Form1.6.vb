@@ -28,10 +28,10 @@ Partial Public Class Form1
             dMem = dMem + (e.Delta / 12)
             ' Each notch adds 10, then integer division cuts the value to a multiple of 10: 45.00
             ' moved up one notch gives 55 and then 50.00.
-            dMem = dMem \ 10 * 10
+            dMem = (dMem \ 10) * 10
         Else
             dMem = dMem + (e.Delta / 1.2)
-            dMem = dMem \ 100 * 100
+            dMem = (dMem \ 100) * 100
         End If
 
         ' Clamp before writing so the text is always in range; the assignment raises TextChanged,
@@ -95,10 +95,10 @@ Partial Public Class Form1
             dMem = dMem \ 1 * 1
         ElseIf Math.Abs(dMem) <= 300 Then
             dMem = dMem + (e.Delta / 12)
-            dMem = dMem \ 10 * 10
+            dMem = (dMem \ 10) * 10
         Else
             dMem = dMem + (e.Delta / 1.2)
-            dMem = dMem \ 100 * 100
+            dMem = (dMem \ 100) * 100
         End If
 
         If dMem < 0.01 Then dMem = 0.01
@@ -148,10 +148,10 @@ Partial Public Class Form1
             dMem = dMem \ 1 * 1
         ElseIf Math.Abs(dMem) <= 300 Then
             dMem = dMem + (e.Delta / 12)
-            dMem = dMem \ 10 * 10
+            dMem = (dMem \ 10) * 10
         Else
             dMem = dMem + (e.Delta / 1.2)
-            dMem = dMem \ 100 * 100
+            dMem = (dMem \ 100) * 100
         End If
 
         If dMem < 0.01 Then dMem = 0.01
@@ -270,10 +270,10 @@ Partial Public Class Form1
             dMem = dMem \ 1 * 1
         ElseIf Math.Abs(dMem) <= 300 Then
             dMem = dMem + (e.Delta / 12)
-            dMem = dMem \ 10 * 10
+            dMem = (dMem \ 10) * 10
         Else
             dMem = dMem + (e.Delta / 1.2)
-            dMem = dMem \ 100 * 100
+            dMem = (dMem \ 100) * 100
         End If
 
         If dMem < 1 Then dMem = 1
@@ -322,10 +322,10 @@ Partial Public Class Form1
             dMem = dMem \ 1 * 1
         ElseIf Math.Abs(dMem) <= 300 Then
             dMem = dMem + (e.Delta / 12)
-            dMem = dMem \ 10 * 10
+            dMem = (dMem \ 10) * 10
         Else
             dMem = dMem + (e.Delta / 1.2)
-            dMem = dMem \ 100 * 100
+            dMem = (dMem \ 100) * 100
         End If
 
         ' Assigning the text raises TextChanged, which then limits the value to 1 to 10.

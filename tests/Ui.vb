@@ -10,7 +10,8 @@ Module Ui
     ''' A Form1 as the start makes it, shown, so Load has run and computed the chain.
     ''' </summary>
     Function Shown() As Form1
-        Dim f As New Form1()
+        ' At the screen's corner, so that the whole window can be looked at.
+        Dim f As New Form1() With {.StartPosition = FormStartPosition.Manual, .Location = Point.Empty}
         f.Show()
         Application.DoEvents()
         Return f
@@ -58,6 +59,50 @@ Module Ui
             Next
         Next
         Return n
+    End Function
+
+    ''' <summary>
+    ''' Does act (a click that opens dialogs) while a timer answers each modal dialog in turn as a
+    ''' user would: the n-th answer gets the n-th dialog, and any further dialog is closed. Returns
+    ''' the dialogs' titles.
+    ''' </summary>
+    Function Answering(ByVal act As Action, ByVal ParamArray answers() As Action(Of Form)) As String()
+        Dim seen As New List(Of String)
+        Dim answered As New HashSet(Of Form)
+        Dim t As New Timer With {.Interval = 100}
+        AddHandler t.Tick, Sub()
+                               Dim dlg = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(d) d.Modal AndAlso d.Visible AndAlso Not answered.Contains(d))
+                               If dlg Is Nothing Then Return
+                               answered.Add(dlg)
+                               AddHandler dlg.VisibleChanged, Sub() If Not dlg.Visible Then answered.Remove(dlg)
+                               seen.Add(dlg.Text)
+                               If seen.Count <= answers.Length Then answers(seen.Count - 1)(dlg) Else dlg.Close()
+                           End Sub
+        t.Start()
+        Try
+            act()
+        Finally
+            t.Dispose()
+        End Try
+        Return seen.ToArray()
+    End Function
+
+    Function Press(ByVal button As String) As Action(Of Form)
+        Return Sub(d) d.Controls.OfType(Of Button)().First(Function(b) b.Text = button).PerformClick()
+    End Function
+
+    ''' <summary>
+    ''' Types into the dialog's text field (an input box's box, a file dialog's file name) and
+    ''' presses its accept button; check, if given, sees what the field showed first.
+    ''' </summary>
+    Function Typing(ByVal text As String, Optional ByVal check As Action(Of String) = Nothing) As Action(Of Form)
+        Return Sub(d)
+                   Dim field As Control = d.Controls.OfType(Of TextBox)().FirstOrDefault()
+                   If field Is Nothing Then field = d.Controls.OfType(Of ComboBox)().First(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown)
+                   If check IsNot Nothing Then check(field.Text)
+                   field.Text = text
+                   d.Controls.OfType(Of Button)().First(Function(b) {"OK", "Save", "Open"}.Contains(b.Text)).PerformClick()
+               End Sub
     End Function
 
 End Module

@@ -80,6 +80,15 @@ Public Class WindowTests
             Assert.Equal("80.000", f.TextBox14.Text)
             f.TextBox14.Text = ""
             Assert.Equal("0.001", f.TextBox14.Text)
+            ' Each wheel handler snaps to its band's step: 0.005 + 0.0001, and 45 + 10 down to 50.
+            f.CheckBox2.Checked = False
+            f.TextBox21.Text = "0.005"
+            Wheel(f.TextBox21, 1)
+            Assert.Equal("5.1e-3", f.TextBox21.Text)
+            f.CheckBox6.Checked = True
+            f.TextBox28.Text = "45"
+            Wheel(f.TextBox28, 1)
+            Assert.Equal("50.00", f.TextBox28.Text)
 
             KeyUp(f.TextBox3, Keys.PageUp)
             Assert.Equal(1.5, Val(f.TextBox3.Text))

@@ -40,8 +40,9 @@ Public Class ToolTests
                         args = File.ReadAllText(Path.Combine(p, "cmdline")).Split(ChrW(0))
                     Catch ex As IOException
                     End Try
-                    If args.Length > 1 AndAlso args(0) = "xmessage" AndAlso args.Any(Function(a) a.EndsWith("/TransmitReceiveHelp.mht")) Then
-                        shown = args.First(Function(a) a.EndsWith(".mht"))
+                    Dim help = args.FirstOrDefault(Function(a) a.EndsWith("/TransmitReceiveHelp.mht"))
+                    If help IsNot Nothing AndAlso args(0) = "xmessage" Then
+                        shown = help
                         Process.GetProcessById(CInt(Path.GetFileName(p))).Kill()
                     End If
                 Next

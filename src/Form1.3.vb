@@ -375,6 +375,7 @@ Partial Public Class Form1
         If bStartUpFlg Then Exit Sub                            '起動中
 
         Call FormSizePosAdjust(150)                     'フォームを調整
+        Me.Refresh()
         Call ClacAndDisp()
     End Sub
 

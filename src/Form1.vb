@@ -16,6 +16,15 @@ Partial Public Class Form1
         nnx = Val(TextBox26.Text)
     End Sub
 
+    ''' <summary>
+    ''' The plots are drawn straight onto the boxes. Under Mono the boxes are repainted later, from
+    ''' the message queue, which would wipe what is drawn after Refresh; so those repaints run here.
+    ''' </summary>
+    Public Overrides Sub Refresh()
+        MyBase.Refresh()
+        Application.DoEvents()
+    End Sub
+
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim chkRet As MsgBoxResult   '　チェック結果をうける変数
         Dim ps() As System.Diagnostics.Process  '　実行中のアプリケーション配列

@@ -211,4 +211,25 @@ Public Class WindowTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub Plots_StayOnScreenAfterAFieldChangeAWheelNotchAndAResize()
+        Using f = Shown()
+            ' What a user sees once the window's pending repaints have run.
+            Dim traced = Function(box As Control)
+                             For i = 1 To 5
+                                 Application.DoEvents()
+                                 Threading.Thread.Sleep(50)
+                             Next
+                             Return CountPixels(Snap(box), Color.Black)
+                         End Function
+            f.TextBox2.Text = "30"
+            Assert.InRange(traced(f.PictureBox1), 100, Integer.MaxValue)
+            Wheel(f.TextBox2, 1)
+            Assert.InRange(traced(f.PictureBox6), 100, Integer.MaxValue)
+            f.Size = New Size(1100, 1000)
+            Assert.InRange(traced(f.PictureBox1), 100, Integer.MaxValue)
+            Assert.InRange(traced(f.PictureBox6), 100, Integer.MaxValue)
+        End Using
+    End Sub
+
 End Class

@@ -666,7 +666,7 @@ Partial Public Class Form1
         bb1 = 2 * ZD / (ZD + Zl)        'delay line to crystal
         ' Tpg always comes from TextBox3, whichever radio button is checked.
         total_attenuation_for_couplant = Val(TextBox3.Text) * NoOfDataOfOneWave
-        For n = 0 To NoOfDataOfOneWave * fo - 1  ' Zero any Data.
+        For n = 0 To 32767  ' Zero any Data.
             XOP(n) = 0
         Next n
         ' Square mode is a plain running sum of the Tpg + 1 samples XIP(n - Tpg) to XIP(n) with no
@@ -752,7 +752,7 @@ Partial Public Class Form1
 
         M4 = Val(TextBox15.Text)        'fo Center frequency.  MHz
         '
-        For i = 0 To NoOfDataOfOneWave * M4 - 1
+        For i = 0 To 32767
             XIP(i) = 0
         Next i
         '

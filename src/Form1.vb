@@ -537,7 +537,7 @@ Partial Public Class Form1
             KnMEx = Val(TextBox3.Text) * NoOfDataOfOneWave
         End If
 
-        For i = 0 To NoOfDataOfOneWave * q - 1
+        For i = 0 To 32767
             XII(i) = 0
         Next i
 

@@ -40,6 +40,13 @@ Public Class WindowTests
             For n = 1 To 1023
                 Assert.Equal(xcr(n) - xcr(n - 1), xip(n), 12)
             Next
+
+            ' A run over fewer waves leaves nothing of a longer run past its end.
+            f.TextBox15.Text = "20"
+            f.TextBox15.Text = "16"
+            For Each name In {"XIP", "XOP", "XII"}
+                Assert.All(Stage(f, name, 32768).Skip(1024), Sub(v) Assert.Equal(0.0, v))
+            Next
         End Using
     End Sub
 

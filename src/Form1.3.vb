@@ -149,7 +149,7 @@ Partial Public Class Form1
                     End If
                 Next
             Case "EXP"
-                For I = 0 To ((T1 * M) + L1 - 1) Step 1
+                For I = 0 To (T1 * M - 1) Step 1
                     x(i + L1) += (Math.Exp(-A * I / M))
                 Next
             Case "EXPSIN"

@@ -69,6 +69,12 @@ Public Class HelpersTests
         x = Generate("BURST")
         Assert.Equal({0.0, -1, -1, -1, -1, 0, 0, 0, 0, -1, -1, -1, -1, 0, 0, 0, 0, 0}, x.Skip(2).Take(18))
 
+        ' EXP fills the wave's 16 samples after the delay, so 3 + 16 entries hold it.
+        Dim exp(18) As Double
+        Call New Form1().FuncGenerate("EXP", 3, 2, 1, 0, 0, 0, exp, 8)
+        Assert.Equal({0.0, 1.0}, {exp(2), exp(3)})
+        Assert.Equal(Math.Exp(-15 / 8), exp(18), 12)
+
         x = Generate("EXPSIN")
         Assert.Equal(0.0, x(3))
         Assert.Equal(Math.Exp(-0.25), x(3 + 2), 12)

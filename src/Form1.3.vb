@@ -608,7 +608,7 @@ Partial Public Class Form1
         ' Values up to 0.05 are shown as "0.0e0" with two significant digits, e.g. 0.00123 as
         ' "1.2e-3". The next notch starts from this rounded text.
         If myD > 0.05 Then
-            TextBox2.Text = Format(myD, "0.00")
+            TextBox2.Text = Format(myD, "0.00#")
         Else
             TextBox2.Text = Format(myD, "0.0e0")
         End If
@@ -668,7 +668,7 @@ Partial Public Class Form1
             myD = 200
         End If
         If myD > 0.05 Then
-            TextBox5.Text = Format(myD, "0.00")
+            TextBox5.Text = Format(myD, "0.00#")
         Else
             TextBox5.Text = Format(myD, "0.0e0")
         End If

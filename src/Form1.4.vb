@@ -62,7 +62,7 @@ Partial Public Class Form1
 
         '--- 表示 -- 
         If dDeta > 0.05 Then
-            TextBox8.Text = VB.Format(dDeta, "0.00")
+            TextBox8.Text = VB.Format(dDeta, "0.00#")
         Else
             TextBox8.Text = VB.Format(dDeta, "0.0e0")
         End If
@@ -129,7 +129,7 @@ Partial Public Class Form1
 
         '--- 表示 -- 
         If dDeta > 0.05 Then
-            TextBox11.Text = VB.Format(dDeta, "0.00")
+            TextBox11.Text = VB.Format(dDeta, "0.00#")
         Else
             TextBox11.Text = VB.Format(dDeta, "0.0e0")
         End If
@@ -502,7 +502,7 @@ Partial Public Class Form1
 
         '--- 表示 -- 
         If dDeta > 0.05 Then
-            TextBox19.Text = VB.Format(dDeta, "0.00")
+            TextBox19.Text = VB.Format(dDeta, "0.00#")
         Else
             TextBox19.Text = VB.Format(dDeta, "0.0e0")
         End If
@@ -639,7 +639,7 @@ Partial Public Class Form1
 
         '--- 表示 -- 
         If dDeta > 0.05 Then
-            TextBox22.Text = VB.Format(dDeta, "0.00")
+            TextBox22.Text = VB.Format(dDeta, "0.00#")
         Else
             TextBox22.Text = VB.Format(dDeta, "0.0e0")
         End If
@@ -705,7 +705,7 @@ Partial Public Class Form1
 
         '--- 表示 -- 
         If dDeta > 0.05 Then
-            TextBox23.Text = VB.Format(dDeta, "0.00")
+            TextBox23.Text = VB.Format(dDeta, "0.00#")
         Else
             TextBox23.Text = VB.Format(dDeta, "0.0e0")
         End If

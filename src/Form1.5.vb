@@ -45,7 +45,7 @@ Partial Public Class Form1
         ' Values up to 0.05 are shown in exponent form so small steps stay visible; for example,
         ' 0.0051 shows as 5.1e-3.
         If TP > 0.05 Then
-            TextBox21.Text = Format(TP, "0.00")
+            TextBox21.Text = Format(TP, "0.00#")
         Else
             TextBox21.Text = Format(TP, "0.0e0")
         End If

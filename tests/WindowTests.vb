@@ -92,6 +92,11 @@ Public Class WindowTests
             f.TextBox21.Text = "0.005"
             Wheel(f.TextBox21, 1)
             Assert.Equal("5.1e-3", f.TextBox21.Text)
+            ' From 0.05 a notch adds 0.001, which the box shows, so the next notch goes on from it.
+            f.TextBox21.Text = "0.05"
+            Wheel(f.TextBox21, 1)
+            Wheel(f.TextBox21, 1)
+            Assert.Equal("0.052", f.TextBox21.Text)
             f.CheckBox6.Checked = True
             f.TextBox28.Text = "45"
             Wheel(f.TextBox28, 1)

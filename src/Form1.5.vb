@@ -245,6 +245,8 @@ Partial Public Class Form1
                     MsgBox("Can be use TXT,CSV DAT only", MsgBoxStyle.OkOnly, "Caution")
                     Exit Sub
                 End If
+            Else
+                Exit Sub
             End If
             SF = .FileName
         End With

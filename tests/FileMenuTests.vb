@@ -40,7 +40,12 @@ Public Class FileMenuTests
         Assert.Equal({" 128 ,  0", " 129 , -1"}, lines.Skip(32 + 128).Take(2))
         Assert.Equal("LastData,Sample Works Co.Ltd.2009/12/25", lines.Last())
 
+        ' Cancel on the next save leaves the file as it was.
         f.RadioButton4.Checked = True
+        Dim text = System.IO.File.ReadAllText(file)
+        Assert.Equal({"Save Data As..."}, Answering(Sub() f.SaveAsToolStripMenuItem.PerformClick(), Press("Cancel")))
+        Assert.Equal(text, System.IO.File.ReadAllText(file))
+
         f.TextBox15.Text = "12"
         Assert.NotEqual(saved, Stage(f, "XX"))
         Assert.Equal({"Function Data Open"}, Answering(Sub() f.LoadWaveToolStripMenuItem.PerformClick(), Typing(file)))

@@ -391,7 +391,8 @@ L0:
     Private Sub LoadWaveToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LoadWaveToolStripMenuItem.Click
         DataOpen("PULSER")
         ' Checking RadioButton6 raises its handler, which recalculates with the loaded wave. If it
-        ' is already checked, no recalculation happens here.
+        ' is already checked, the recalculation is started here.
+        If ExtFileLoaded And RadioButton6.Checked Then ClacAndDisp()
         If ExtFileLoaded And RadioButton6.Checked = False Then RadioButton6.Checked = True
     End Sub
 

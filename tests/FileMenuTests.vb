@@ -45,6 +45,8 @@ Public Class FileMenuTests
         Dim text = System.IO.File.ReadAllText(file)
         Assert.Equal({"Save Data As..."}, Answering(Sub() f.SaveAsToolStripMenuItem.PerformClick(), Press("Cancel")))
         Assert.Equal(text, System.IO.File.ReadAllText(file))
+        Dim steps = Stage(f, "XX"), stepFile = Path.Combine(dir, "step.csv")
+        Answering(Sub() f.SaveAsToolStripMenuItem.PerformClick(), Typing(stepFile))
 
         f.TextBox15.Text = "12"
         Assert.NotEqual(saved, Stage(f, "XX"))
@@ -52,6 +54,9 @@ Public Class FileMenuTests
         Assert.True(f.RadioButton6.Checked)
         Assert.Equal("16", f.TextBox15.Text)
         Assert.Equal(saved, Stage(f, "XX"))
+        ' A wave loaded while Ext is already chosen is taken at once (its first 5 waves, as N says).
+        Answering(Sub() f.LoadWaveToolStripMenuItem.PerformClick(), Typing(stepFile))
+        Assert.Equal(steps.Take(320), Stage(f, "XX", 320))
     End Sub
 
     <Fact>

@@ -316,6 +316,9 @@ Partial Public Class Form1
 
         ' This keeps zero inside the range so the baseline is at 0.
         If min > 0 Then min = 0
+        ' An all-zero trace gives a flat spectrum (NaN on the log scale) with no range to scale
+        ' to, so it is left undrawn, as the time plots leave a zero trace.
+        If Not (max > min) Then Exit Sub
 
         g = New Graph(pic, 0, N - 1, min, max, 20, 20)
 

@@ -183,6 +183,11 @@ Public Class WindowTests
             Dim source = CountPixels(Snap(f.PictureBox11), Color.Blue)
             f.TextBox31.Text = "5"
             Assert.NotEqual(source, CountPixels(Snap(f.PictureBox11), Color.Blue))
+
+            ' A delay past the transformed samples leaves a flat spectrum, on either scale.
+            f.TextBox25.Text = "10"
+            f.CheckBox9.Checked = False
+            Assert.Equal(0, CountPixels(Snap(f.PictureBox11), Color.Blue))
         End Using
     End Sub
 

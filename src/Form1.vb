@@ -335,9 +335,9 @@ Partial Public Class Form1
         End If
 
         For k = 1 To N - 1
-            If k Mod (M / 4) = 0 Then
+            If k Mod (M) = 0 Then
                 g.Line(k, -(max - min) / 40, k, 0, Color.Red, 1)
-            ElseIf k Mod (M) = 0 Then
+            ElseIf k Mod (M / 4) = 0 Then
                 g.Line(k, -(max - min) / 80, k, 0, Color.Red, 1)
             End If
 

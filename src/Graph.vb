@@ -212,7 +212,7 @@ Public Class Graph
         MyBrush.Color = cl
 
         Dim xx As Single = CSng(kx * x)
-        Dim yy As Single = CSng(ky * y)
+        Dim yy As Single = CSng(-ky * y)
         ' Height is taken as fsize and width as 0.8*fsize per character: "FFT" at size 8 gives w =
         ' 19.2.
         h = fsize

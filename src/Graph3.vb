@@ -90,7 +90,8 @@ Public Class Graph3
         xw = xx2
         y = yy1
         yw = yy2
-        Call PCnv(x1, y1, x2, y2)
+        ' xx1 and yy1 now give the origin, where "+" crosses its axes.
+        Call PCnv(0, 0, 0, 0)
         ' ProperCase makes a lower-case code such as "t" match.
         index = StrConv(index, VbStrConv.ProperCase, 0)
         Select Case index
@@ -122,7 +123,7 @@ Public Class Graph3
     '枠をクリア（フィルする）
     Public Sub ClearFrame(ByVal cl As Color)
         Dim SolidBrush As New System.Drawing.SolidBrush(cl)
-        g.FillRectangle(SolidBrush, Lx1, Ly1, Lx2, Ly2)
+        g.FillRectangle(SolidBrush, Lx1, Ly1, Lx2 - Lx1, Ly2 - Ly1)
     End Sub
     '-----------------------------------------------
     '箱を書く
@@ -145,7 +146,7 @@ Public Class Graph3
         If xx1 > Lx1 And xx1 < Lx2 And yy1 < Ly2 And yy1 > Ly1 And xx2 > Lx1 And xx2 < Lx2 And yy2 < Ly2 And yy2 > Ly1 Then
             MyPen.Color = cl
             MyPen.Width = wl
-            g.DrawEllipse(MyPen, xx1, yy1, xx2, yy2)
+            g.DrawEllipse(MyPen, Math.Min(xx1, xx2), Math.Min(yy1, yy2), Math.Abs(xx2 - xx1), Math.Abs(yy2 - yy1))
         End If
     End Sub
     '-----------------------------------------------
@@ -242,10 +243,12 @@ Public Class Graph3
         Dim font As New System.Drawing.Font("MS明朝", fsize, FontStyle.Regular)
         MyBrush.Color = cl
         Call PCnv(x, y, 0, 0)
-        ' Rotation is in degrees about the surface origin.
+        ' The text starts at the converted point and is turned by fAngle degrees about it.
+        g.TranslateTransform(xx1, yy1)
         g.RotateTransform(fAngle)
         g.DrawString(s, font, MyBrush, 0, 0)
-        ' Rotating back by the same angle stops later drawing on this surface from being rotated.
+        ' Turning and moving back stops later drawing on this surface from being rotated.
         g.RotateTransform(-fAngle)
+        g.TranslateTransform(-xx1, -yy1)
     End Sub
 End Class

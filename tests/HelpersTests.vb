@@ -1,8 +1,8 @@
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>
-''' The numeric and drawing rules the plots rest on: mdFFT, calcLog10, FuncGenerate's shapes, and
-''' the public helpers the program itself does not call (genSinWave, Graph3).
+''' The numeric and drawing rules the plots rest on: mdFFT, calcLog10, FuncGenerate's shapes,
+''' Graph's aligned text, and the public helpers the program itself does not call (genSinWave, Graph3).
 ''' </summary>
 Public Class HelpersTests
 
@@ -133,6 +133,42 @@ Public Class HelpersTests
             For y = 0 To 99
                 Assert.NotEqual(Color.Green.ToArgb(), bmp.GetPixel(50, y).ToArgb())
             Next
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Graph3_FillsItsFrameAndPutsCrossAxesEllipseAndTurnedTextAtTheirPoints()
+        Using bmp As New Bitmap(200, 200), g = Graphics.FromImage(bmp)
+            g.Clear(Color.White)
+            ' Pixels 50..150 both ways show data -5..5, so the origin is at pixel (100, 100).
+            Dim gr As New Graph3(g, 50, 50, 150, 150, -5, -5, 5, 5)
+            gr.ClearFrame(Color.Yellow)
+            Assert.Equal({Color.Yellow.ToArgb(), Color.White.ToArgb()}, {bmp.GetPixel(149, 149).ToArgb(), bmp.GetPixel(160, 160).ToArgb()})
+            gr.DrawAxis(-5, 5, -5, 5, Color.Black, 1, "+")
+            Assert.Equal({Color.Black.ToArgb(), Color.Black.ToArgb()}, {bmp.GetPixel(70, 100).ToArgb(), bmp.GetPixel(100, 70).ToArgb()})
+            ' Corners (-4, 4) and (4, -4) bound a circle of radius 40 pixels about the origin.
+            gr.DrawEllipse(-4, 4, 4, -4, Color.Red, 1)
+            Dim red = (From x In Enumerable.Range(0, 200) From y In Enumerable.Range(0, 200) Where bmp.GetPixel(x, y).ToArgb() = Color.Red.ToArgb() Select Math.Sqrt((x - 100) ^ 2 + (y - 100) ^ 2)).ToArray()
+            Assert.InRange(red.Length, 100, 400)
+            Assert.All(red, Sub(r) Assert.InRange(r, 38.0, 42.0))
+            ' Turned 90 degrees, text from (2, 2), pixel (120, 80), runs down with its top to the left.
+            gr.Drawtext("W", 2, 2, Color.Blue, 12, 90)
+            Dim blue = From x In Enumerable.Range(100, 21) From y In Enumerable.Range(80, 21) Let c = bmp.GetPixel(x, y) Where c.B > 150 And c.R < 100 And c.G < 100
+            Assert.InRange(blue.Count(), 10, 441)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Graph_PutsAlignedTextAtItsPoint()
+        Using f = Shown()
+            ' Data 0..10 both ways fill the box with no margins, so y = 8 lies a fifth of the way down.
+            Dim gr As New Graph(f.PictureBox2, 0, 10, 0, 10, 0, 0)
+            gr.Clear(Color.White)
+            gr.Drawtext("WWW", 5, 8, Color.Red, 12, "TL")
+            Dim box = Snap(f.PictureBox2), h = box.Height
+            Dim red = From x In Enumerable.Range(0, box.Width) From y In Enumerable.Range(0, h) Let c = box.GetPixel(x, y) Where c.R > 150 And c.G < 100 And c.B < 100 Select y
+            Assert.NotEmpty(red)
+            Assert.All(red, Sub(y) Assert.InRange(y, h \ 5 - 2, h \ 5 + 30))
         End Using
     End Sub
 

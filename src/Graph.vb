@@ -183,6 +183,7 @@ Public Class Graph
         g.ScaleTransform(1, -1)
         g.DrawString(s, myFont, MyBrush, CSng(kx * x), CSng(-ky * y))
         g.ScaleTransform(1, -1)
+        myFont.Dispose()
     End Sub
 
     Public Sub Drawtext(ByVal s As String, ByVal x As Double, ByVal y As Double, _
@@ -200,6 +201,7 @@ Public Class Graph
         g.RotateTransform(-fAngle)
         g.TranslateTransform(CSng(-kx * x), CSng(ky * y))
         g.ScaleTransform(1, -1)
+        myFont.Dispose()
     End Sub
     Public Sub Drawtext(ByVal s As String, ByVal x As Double, ByVal y As Double, _
         ByVal cl As Color, ByVal fsize As Integer, ByVal Align As String, _
@@ -250,5 +252,6 @@ Public Class Graph
         g.DrawString(s, font1, MyBrush, xx, yy)
 
         g.ScaleTransform(1, -1)
+        font1.Dispose()
     End Sub
 End Class

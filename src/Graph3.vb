@@ -122,8 +122,9 @@ Public Class Graph3
     '-----------------------------------------------
     '枠をクリア（フィルする）
     Public Sub ClearFrame(ByVal cl As Color)
-        Dim SolidBrush As New System.Drawing.SolidBrush(cl)
-        g.FillRectangle(SolidBrush, Lx1, Ly1, Lx2 - Lx1, Ly2 - Ly1)
+        Using SolidBrush As New System.Drawing.SolidBrush(cl)
+            g.FillRectangle(SolidBrush, Lx1, Ly1, Lx2 - Lx1, Ly2 - Ly1)
+        End Using
     End Sub
     '-----------------------------------------------
     '箱を書く
@@ -235,6 +236,7 @@ Public Class Graph3
                 yy1 = yy1 + ys
         End Select
         g.DrawString(s, font, MyBrush, xx1, yy1)
+        font.Dispose()
     End Sub
 
     '-----------------------------------------------
@@ -250,5 +252,6 @@ Public Class Graph3
         ' Turning and moving back stops later drawing on this surface from being rotated.
         g.RotateTransform(-fAngle)
         g.TranslateTransform(-xx1, -yy1)
+        font.Dispose()
     End Sub
 End Class

@@ -282,7 +282,7 @@ Partial Public Class Form1
         If bStartUpFlg Then Exit Sub                            '起動中
 
         ' Assigning Text here re-enters this handler once. The clamped value passes both checks,
-        ' so ClacAndDisp runs twice for one clamp.
+        ' so CalcAndDisp runs twice for one clamp.
         If Val(TextBox14.Text) < 0.001 Then
             TextBox14.Text = "0.001"
         End If
@@ -290,7 +290,7 @@ Partial Public Class Form1
             TextBox14.Text = "999.999"
         End If
         Me.Refresh()
-        Call ClacAndDisp()
+        Call CalcAndDisp()
     End Sub
 
 #End Region
@@ -364,7 +364,7 @@ Partial Public Class Form1
             TextBox13.Text = " 999.999"
         End If
         Me.Refresh()
-        Call ClacAndDisp()
+        Call CalcAndDisp()
     End Sub
 
 #End Region
@@ -376,7 +376,7 @@ Partial Public Class Form1
 
         Call FormSizePosAdjust(150)                     'フォームを調整
         Me.Refresh()
-        Call ClacAndDisp()
+        Call CalcAndDisp()
     End Sub
 
 
@@ -463,7 +463,7 @@ Partial Public Class Form1
             TextBox19.Enabled = True
             TextBox20.Enabled = True
         End If
-        ClacAndDisp()
+        CalcAndDisp()
     End Sub
 #End Region
 
@@ -536,7 +536,7 @@ Partial Public Class Form1
         ' Recalculates only while one of these five options is selected; the clamping above
         ' happens regardless.
         If RadioButton1.Checked Or RadioButton10.Checked Or RadioButton11.Checked Or RadioButton12.Checked Or RadioButton13.Checked Then
-            Call ClacAndDisp()
+            Call CalcAndDisp()
         End If
 
 
@@ -549,19 +549,19 @@ Partial Public Class Form1
     Private Sub TextBox1_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox1.TextChanged
         If bStartUpFlg Then Exit Sub                            '起動中
         ' These fields recalculate on every change with no range check.
-        ClacAndDisp()
+        CalcAndDisp()
     End Sub
     Private Sub TextBox6_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox6.TextChanged
         If bStartUpFlg Then Exit Sub                            '起動中
-        ClacAndDisp()
+        CalcAndDisp()
     End Sub
     Private Sub TextBox9_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox9.TextChanged
         If bStartUpFlg Then Exit Sub                            '起動中
-        ClacAndDisp()
+        CalcAndDisp()
     End Sub
     Private Sub TextBox12_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox12.TextChanged
         If bStartUpFlg Then Exit Sub                            '起動中
-        ClacAndDisp()
+        CalcAndDisp()
     End Sub
 
 
@@ -625,7 +625,7 @@ Partial Public Class Form1
             TextBox2.Text = "200"
         End If
         Me.Refresh()
-        Call ClacAndDisp()
+        Call CalcAndDisp()
     End Sub
 #End Region
 
@@ -686,7 +686,7 @@ Partial Public Class Form1
             TextBox5.Text = "500"
         End If
         Me.Refresh()
-        Call ClacAndDisp()
+        Call CalcAndDisp()
     End Sub
 #End Region
 

@@ -83,7 +83,7 @@ Partial Public Class Form1
 
         ' Repaints the form so the corrected text is visible before the recalculation runs.
         Me.Refresh()
-        ClacAndDisp()
+        CalcAndDisp()
     End Sub
 
     ''' <summary>
@@ -146,7 +146,7 @@ Partial Public Class Form1
         End If
 
         Me.Refresh()
-        ClacAndDisp()
+        CalcAndDisp()
     End Sub
 
     Private Sub TextBox15_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox15.TextChanged
@@ -167,7 +167,7 @@ Partial Public Class Form1
         End If
 
         Me.Refresh()
-        ClacAndDisp()
+        CalcAndDisp()
     End Sub
 
     ''' <summary>
@@ -243,7 +243,7 @@ Partial Public Class Form1
         End If
 
         Me.Refresh()
-        ClacAndDisp()
+        CalcAndDisp()
     End Sub
 
     Private Sub TextBox4_KeyUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox4.KeyUp
@@ -311,7 +311,7 @@ Partial Public Class Form1
         End If
 
         Me.Refresh()
-        ClacAndDisp()
+        CalcAndDisp()
     End Sub
 
     Private Sub TextBox7_KeyUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox7.KeyUp
@@ -379,7 +379,7 @@ Partial Public Class Form1
         End If
 
         Me.Refresh()
-        ClacAndDisp()
+        CalcAndDisp()
     End Sub
 
     Private Sub TextBox10_KeyUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox10.KeyUp
@@ -447,16 +447,16 @@ Partial Public Class Form1
         End If
 
         Me.Refresh()
-        ClacAndDisp()
+        CalcAndDisp()
     End Sub
 
     ''' <summary>
-    ''' No clamping is applied to this box; ClacAndDisp runs on any change once startup is over.
+    ''' No clamping is applied to this box; CalcAndDisp runs on any change once startup is over.
     ''' </summary>
     Private Sub TextBox18_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox18.TextChanged
         If bStartUpFlg = True Then Exit Sub
 
-        ClacAndDisp()
+        CalcAndDisp()
     End Sub
 
     ''' <summary>
@@ -508,7 +508,7 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub TextBox119_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox19.TextChanged
+    Private Sub TextBox19_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox19.TextChanged
         If bStartUpFlg = True Then Exit Sub
 
         If Val(TextBox19.Text) < 0.00001 Then
@@ -518,7 +518,7 @@ Partial Public Class Form1
             TextBox19.Text = "200"
         End If
 
-        ClacAndDisp()
+        CalcAndDisp()
     End Sub
 
     Private Sub TextBox20_KeyUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox20.KeyUp
@@ -586,13 +586,13 @@ Partial Public Class Form1
         End If
 
         Me.Refresh()
-        ClacAndDisp()
+        CalcAndDisp()
     End Sub
 
     Private Sub TextBox21_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
         If bStartUpFlg = True Then Exit Sub
 
-        ClacAndDisp()
+        CalcAndDisp()
     End Sub
 
     ''' <summary>
@@ -658,7 +658,7 @@ Partial Public Class Form1
             TextBox22.Text = "100000"
         End If
 
-        ClacAndDisp()
+        CalcAndDisp()
     End Sub
 
     ''' <summary>
@@ -723,7 +723,7 @@ Partial Public Class Form1
             TextBox23.Text = "100000"
         End If
 
-        ClacAndDisp()
+        CalcAndDisp()
     End Sub
 
     ''' <summary>
@@ -762,7 +762,7 @@ Partial Public Class Form1
         ' Recalculation from this box happens only when one of these six options is selected. The
         ' clamps above apply either way.
         If RadioButton2.Checked Or RadioButton5.Checked Or RadioButton10.Checked Or RadioButton11.Checked Or RadioButton12.Checked Or RadioButton13.Checked Then
-            ClacAndDisp()
+            CalcAndDisp()
         End If
     End Sub
 

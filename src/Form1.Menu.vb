@@ -53,11 +53,11 @@ Partial Public Class Form1
 
     Private Sub TextBox21_TextChanged_2(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox21.TextChanged
         If bStartUpFlg Then Exit Sub
-        ' Assigning Text here raises this handler again, so a clamped entry runs ClacAndDisp
+        ' Assigning Text here raises this handler again, so a clamped entry runs CalcAndDisp
         ' twice.
         If Val(TextBox21.Text) < 0.001 Then TextBox21.Text = "0.001"
         If Val(TextBox21.Text) > 100000 Then TextBox21.Text = "100000"
-        ClacAndDisp()
+        CalcAndDisp()
     End Sub
 
     Private Sub CheckBox2_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox2.CheckedChanged
@@ -71,7 +71,7 @@ Partial Public Class Form1
             TextBox22.Enabled = True
             TextBox23.Enabled = True
         End If
-        ClacAndDisp()
+        CalcAndDisp()
     End Sub
 
     Private Sub TextBox24_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox24.KeyUp
@@ -113,7 +113,7 @@ Partial Public Class Form1
         If Val(TextBox24.Text) < 0.0# Then TextBox24.Text = "0.0"
         If Val(TextBox24.Text) > 99.99 Then TextBox24.Text = "99.9"
         Me.Refresh()
-        ClacAndDisp()
+        CalcAndDisp()
     End Sub
 
     ''' <summary>
@@ -123,35 +123,35 @@ Partial Public Class Form1
     Private Sub RadioButton4_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton4.CheckedChanged
         If bStartUpFlg Then Exit Sub
         If RadioButton4.Checked Then
-            ClacAndDisp()
+            CalcAndDisp()
         End If
     End Sub
 
     Private Sub RadioButton3_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton3.CheckedChanged
         If bStartUpFlg Then Exit Sub
         If RadioButton3.Checked Then
-            ClacAndDisp()
+            CalcAndDisp()
         End If
     End Sub
 
     Private Sub RadioButton2_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton2.CheckedChanged
         If bStartUpFlg Then Exit Sub
         If RadioButton2.Checked Then
-            ClacAndDisp()
+            CalcAndDisp()
         End If
     End Sub
 
     Private Sub RadioButton5_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton5.CheckedChanged
         If bStartUpFlg Then Exit Sub
         If RadioButton5.Checked Then
-            ClacAndDisp()
+            CalcAndDisp()
         End If
     End Sub
 
     Private Sub RadioButton1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton1.CheckedChanged
         If bStartUpFlg Then Exit Sub
         If RadioButton1.Checked Then
-            ClacAndDisp()
+            CalcAndDisp()
         End If
     End Sub
 
@@ -196,7 +196,7 @@ Partial Public Class Form1
         ' 20 cycles the limit is 18.
         If Val(TextBox25.Text) > 0.9 * Val(TextBox15.Text) Then TextBox25.Text = Str(0.9 * Val(TextBox15.Text))
         Me.Refresh()
-        ClacAndDisp()
+        CalcAndDisp()
     End Sub
 
     Private Sub ToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem1.Click
@@ -299,7 +299,7 @@ L1:
             MsgBox(ST, MsgBoxStyle.Information, "Error")
         End If
         Me.Cursor = Cursors.Default
-        ClacAndDisp()
+        CalcAndDisp()
     End Sub
 
     Private Sub DataOpen(ByVal Index As String)
@@ -385,14 +385,14 @@ L0:
             MsgBox(ST, MsgBoxStyle.Information, "Error")
         End If
         Me.Cursor = Cursors.Default
-        ClacAndDisp()
+        CalcAndDisp()
     End Sub
 
     Private Sub LoadWaveToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LoadWaveToolStripMenuItem.Click
         DataOpen("PULSER")
         ' Checking RadioButton6 raises its handler, which recalculates with the loaded wave. If it
         ' is already checked, the recalculation is started here.
-        If ExtFileLoaded And RadioButton6.Checked Then ClacAndDisp()
+        If ExtFileLoaded And RadioButton6.Checked Then CalcAndDisp()
         If ExtFileLoaded And RadioButton6.Checked = False Then RadioButton6.Checked = True
     End Sub
 
@@ -424,7 +424,7 @@ L0:
         TextBox8.Enabled = False
         TextBox9.Enabled = False
         If RadioButton8.Checked Then
-            ClacAndDisp()
+            CalcAndDisp()
         End If
     End Sub
 
@@ -437,7 +437,7 @@ L0:
         TextBox8.Enabled = False
         TextBox9.Enabled = False
         If RadioButton9.Checked Then
-            ClacAndDisp()
+            CalcAndDisp()
         End If
     End Sub
 
@@ -450,7 +450,7 @@ L0:
         TextBox8.Enabled = True
         TextBox9.Enabled = True
         If RadioButton7.Checked Then
-            ClacAndDisp()
+            CalcAndDisp()
         End If
     End Sub
 
@@ -483,34 +483,34 @@ L0:
         If nnx < 3 Then nnx = 3 : TextBox26.Text = "3"
 
         Me.Refresh()
-        ClacAndDisp()
+        CalcAndDisp()
     End Sub
 
     Private Sub RadioButton10_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton10.CheckedChanged
         If bStartUpFlg Then Exit Sub
         If RadioButton10.Checked Then
-            ClacAndDisp()
+            CalcAndDisp()
         End If
     End Sub
 
     Private Sub RadioButton11_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton11.CheckedChanged
         If bStartUpFlg Then Exit Sub
         If RadioButton11.Checked Then
-            ClacAndDisp()
+            CalcAndDisp()
         End If
     End Sub
 
     Private Sub RadioButton12_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton12.CheckedChanged
         If bStartUpFlg Then Exit Sub
         If RadioButton12.Checked Then
-            ClacAndDisp()
+            CalcAndDisp()
         End If
     End Sub
 
     Private Sub RadioButton13_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton13.CheckedChanged
         If bStartUpFlg Then Exit Sub
         If RadioButton13.Checked Then
-            ClacAndDisp()
+            CalcAndDisp()
         End If
     End Sub
 
@@ -522,7 +522,7 @@ L0:
             Exit Sub
         End If
         If RadioButton6.Checked Then
-            ClacAndDisp()
+            CalcAndDisp()
         End If
     End Sub
 
@@ -553,7 +553,7 @@ L0:
         If Val(TextBox27.Text) < 1.0# Then TextBox27.Text = "1"
         If Val(TextBox27.Text) > 100.0# Then TextBox27.Text = "100"
         Me.Refresh()
-        ClacAndDisp()
+        CalcAndDisp()
     End Sub
 
     Private Sub CheckBox6_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox6.CheckedChanged
@@ -568,7 +568,7 @@ L0:
         End If
         bStartUpFlg = False
         Me.Refresh()
-        ClacAndDisp()
+        CalcAndDisp()
     End Sub
 
     Private Sub TextBox28_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox28.KeyUp

@@ -54,7 +54,7 @@ Partial Public Class Form1
         ' Repaint first so the old plots are cleared. Graphs drawn through CreateGraphics are not
         ' kept and would be wiped by a later repaint.
         Me.Refresh()
-        Call ClacAndDisp()
+        Call CalcAndDisp()
     End Sub
 
     ''' <summary>
@@ -113,7 +113,7 @@ Partial Public Class Form1
         If Val(TextBox29.Text) > 99.99 Then TextBox29.Text = "99.99"
 
         Me.Refresh()
-        Call ClacAndDisp()
+        Call CalcAndDisp()
     End Sub
 
     Private Sub TextBox30_KeyUp(ByVal sender As Object, ByVal e As KeyEventArgs) Handles TextBox30.KeyUp
@@ -164,7 +164,7 @@ Partial Public Class Form1
         If Val(TextBox30.Text) < 0.01 Then TextBox30.Text = "0.01"
         If Val(TextBox30.Text) > 99.99 Then TextBox30.Text = "99.99"
         Me.Refresh()
-        Call ClacAndDisp()
+        Call CalcAndDisp()
     End Sub
 #End Region
 
@@ -183,7 +183,7 @@ Partial Public Class Form1
         End If
         bStartUpFlg = False
         Me.Refresh()
-        Call ClacAndDisp()
+        Call CalcAndDisp()
     End Sub
 
     ''' <summary>
@@ -199,7 +199,7 @@ Partial Public Class Form1
         End If
         bStartUpFlg = False
         Me.Refresh()
-        Call ClacAndDisp()
+        Call CalcAndDisp()
     End Sub
 
 #End Region
@@ -227,7 +227,7 @@ Partial Public Class Form1
     Private Sub CheckBox5_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox5.CheckedChanged
         If bStartUpFlg = True Then Exit Sub
         Me.Refresh()
-        Call ClacAndDisp()
+        Call CalcAndDisp()
     End Sub
 
     ''' <summary>
@@ -284,7 +284,7 @@ Partial Public Class Form1
     End Sub
 
     ''' <summary>
-    ''' This redraws only the spectrum, not ClacAndDisp, and only while CheckBox4 is checked.
+    ''' This redraws only the spectrum, not CalcAndDisp, and only while CheckBox4 is checked.
     ''' </summary>
     Private Sub TextBox31_TextChanged(ByVal sender As Object, ByVal e As EventArgs) Handles TextBox31.TextChanged
         If bStartUpFlg = True Then Exit Sub

@@ -61,17 +61,17 @@ Partial Public Class Form1
 
         Next
         ' Until this point Button2_Click and CalcFFTs return at once. The flag must be cleared
-        ' before the first ClacAndDisp so the spectra can be computed.
+        ' before the first CalcAndDisp so the spectra can be computed.
         bStartUpFlg = False
 
         FormSizePosAdjust(150)
         Text = Text & "  (C)Contoso Acoustics Inc."
-        ClacAndDisp()
+        CalcAndDisp()
     End Sub
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         If bStartUpFlg = True Then Exit Sub
-        ClacAndDisp()
+        CalcAndDisp()
     End Sub
 
     Sub CalcFFTs()
@@ -391,7 +391,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Sub ClacAndDisp()
+    Sub CalcAndDisp()
         Dim NN As Integer
         Dim i As Integer
 

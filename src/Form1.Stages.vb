@@ -128,12 +128,12 @@ Partial Public Class Form1
         Dim j As Double
         Dim Max, Min As Double
         Dim n0 As Double
-        Dim ContrastOffset As String
+        Dim GraphTitle As String
 
-        ContrastOffset = "Input from Couplant"
+        GraphTitle = "Input from Couplant"
 
         ' CheckBox5 blanks the plot title in every stage.
-        If CheckBox5.Checked = True Then ContrastOffset = ""
+        If CheckBox5.Checked = True Then GraphTitle = ""
 
 
         Dim total_attenuation_for_couplant As Double   '1往復で消費される量
@@ -251,7 +251,7 @@ Partial Public Class Form1
         ' Nothing is drawn when the scale is zero at both ends, as happens for an all-zero
         ' waveform or an unset scale.
         If (Max <> 0) Or (Min <> 0) Then
-            DrawData(PictureBox7, XDI, 0, NoOfDataOfOneWave * fo, NoOfDataOfOneWave, Color.Black, Max, Min, ContrastOffset, 0, LargeScalePitch, Color.LightGray)
+            DrawData(PictureBox7, XDI, 0, NoOfDataOfOneWave * fo, NoOfDataOfOneWave, Color.Black, Max, Min, GraphTitle, 0, LargeScalePitch, Color.LightGray)
         End If
     End Sub
     Public Sub CalcCouplantInput()
@@ -339,11 +339,11 @@ Partial Public Class Form1
         Dim Max, Min As Double
         Dim Gx1 As Double
         Dim xxx As Double
-        Dim ContrastOffset As String
+        Dim GraphTitle As String
 
-        ContrastOffset = "Output from Couplant"
+        GraphTitle = "Output from Couplant"
 
-        If CheckBox5.Checked = True Then ContrastOffset = ""
+        If CheckBox5.Checked = True Then GraphTitle = ""
         Dim total_attenuation_for_couplant As Double
 
         Dim Roc As Double
@@ -439,7 +439,7 @@ Partial Public Class Form1
             DrawDataCLEAR(PictureBox6, Color.LightCyan)
         End If
         If (Max <> 0) Or (Min <> 0) Then
-            DrawData(PictureBox6, XCO, 0, NoOfDataOfOneWave * fo, NoOfDataOfOneWave, Color.Black, Max, Min, ContrastOffset, 0, LargeScalePitch, Color.LightGray)
+            DrawData(PictureBox6, XCO, 0, NoOfDataOfOneWave * fo, NoOfDataOfOneWave, Color.Black, Max, Min, GraphTitle, 0, LargeScalePitch, Color.LightGray)
         End If
     End Sub
     Public Sub CalcDelayOutput()
@@ -489,11 +489,11 @@ Partial Public Class Form1
         Dim Gx1 As Double
         Dim Zl, Zdp, ZD As Double
         Dim xxx As Double
-        Dim ContrastOffset As String
+        Dim GraphTitle As String
 
-        ContrastOffset = "Output from Delay"
+        GraphTitle = "Output from Delay"
 
-        If CheckBox5.Checked = True Then ContrastOffset = ""
+        If CheckBox5.Checked = True Then GraphTitle = ""
         Dim total_attenuation_for_couplant As Double
 
         Dim Roc As Double
@@ -579,7 +579,7 @@ Partial Public Class Form1
             DrawDataCLEAR(PictureBox5, Color.LightPink)
         End If
         If (Max <> 0) Or (Min <> 0) Then
-            DrawData(PictureBox5, XDO, 0, NoOfDataOfOneWave * fo, NoOfDataOfOneWave, Color.Black, Max, Min, ContrastOffset, 0, LargeScalePitch, Color.LightGray)
+            DrawData(PictureBox5, XDO, 0, NoOfDataOfOneWave * fo, NoOfDataOfOneWave, Color.Black, Max, Min, GraphTitle, 0, LargeScalePitch, Color.LightGray)
         End If
     End Sub
 
@@ -632,11 +632,11 @@ Partial Public Class Form1
         Dim Max, Min As Double
         Dim xxx As Double
         Dim ch As Double
-        Dim ContrastOffset As String
+        Dim GraphTitle As String
 
-        ContrastOffset = "X'tal Output Pressure"
+        GraphTitle = "X'tal Output Pressure"
 
-        If CheckBox5.Checked = True Then ContrastOffset = ""
+        If CheckBox5.Checked = True Then GraphTitle = ""
         Dim total_attenuation_for_couplant As Double
 
 
@@ -726,7 +726,7 @@ Partial Public Class Form1
             DrawDataCLEAR(PictureBox4, Color.YellowGreen)
         End If
         If (Max <> 0) Or (Min <> 0) Then
-            DrawData(PictureBox4, XOP, 0, NoOfDataOfOneWave * fo, NoOfDataOfOneWave, Color.Black, Max, Min, ContrastOffset, 0, LargeScalePitch, Color.LightGray)
+            DrawData(PictureBox4, XOP, 0, NoOfDataOfOneWave * fo, NoOfDataOfOneWave, Color.Black, Max, Min, GraphTitle, 0, LargeScalePitch, Color.LightGray)
         End If
     End Sub
     Public Sub CalcIntPress()
@@ -744,11 +744,11 @@ Partial Public Class Form1
         Dim i As Integer
         Dim M4 As Integer
         Dim a, b As Double
-        Dim ContrastOffset As String
+        Dim GraphTitle As String
 
-        ContrastOffset = "X'tal Generated Pressure"
+        GraphTitle = "X'tal Generated Pressure"
 
-        If CheckBox5.Checked = True Then ContrastOffset = ""
+        If CheckBox5.Checked = True Then GraphTitle = ""
 
         M4 = Val(TextBox15.Text)        'fo Center frequency.  MHz
         '
@@ -773,7 +773,7 @@ Partial Public Class Form1
         End If
         '
         If (a <> 0) Or (b <> 0) Then
-            DrawData(PictureBox3, XIP, 0, NoOfDataOfOneWave * M4, NoOfDataOfOneWave, Color.Black, a, b, ContrastOffset, 0, LargeScalePitch, Color.LightGray)
+            DrawData(PictureBox3, XIP, 0, NoOfDataOfOneWave * M4, NoOfDataOfOneWave, Color.Black, a, b, GraphTitle, 0, LargeScalePitch, Color.LightGray)
         End If
     End Sub
 
@@ -800,10 +800,10 @@ Partial Public Class Form1
         Dim MN As Double
         Dim M2 As Integer
         Dim M4 As Integer
-        Dim ContrastOffset As String
-        ContrastOffset = "after Ro*Co Integ."
+        Dim GraphTitle As String
+        GraphTitle = "after Ro*Co Integ."
 
-        If CheckBox5.Checked = True Then ContrastOffset = ""
+        If CheckBox5.Checked = True Then GraphTitle = ""
 
         M2 = Val(TextBox17.Text)        'fs sampling frequency.  MHz
         M4 = Val(TextBox15.Text)        'fo Center frequency.  MHz
@@ -835,7 +835,7 @@ Partial Public Class Form1
         End If
         '
         If (MX <> 0) Or (MN <> 0) Then
-            DrawData(PictureBox2, XCR, 0, NoOfDataOfOneWave * M4, NoOfDataOfOneWave, Color.Black, MX, MN, ContrastOffset, 0, LargeScalePitch, Color.LightGray)
+            DrawData(PictureBox2, XCR, 0, NoOfDataOfOneWave * M4, NoOfDataOfOneWave, Color.Black, MX, MN, GraphTitle, 0, LargeScalePitch, Color.LightGray)
         End If
     End Sub
     Public Sub DrawDataCLEAR(ByRef pic As PictureBox, ByVal cl As Color)
@@ -858,7 +858,7 @@ Partial Public Class Form1
         '
         '       Features: XX(i) = (1/nx) * (XX(i) + XX(i - 1) + ... + XX(i - nx))
         '**********************************************************************
-        Dim XCR2 As Double
+        Dim Sum As Double
         Dim S_NX As Double
         Dim i As Integer        ' 
         Dim k As Integer
@@ -868,30 +868,30 @@ Partial Public Class Form1
         Dim fs As Double
         Dim fo As Double
         Dim Bandwidth As Double
-        Dim XSite As String
+        Dim FuncType As String
         Dim TEMP() As Double = New Double(32768) {}
 
-        XSite = "SPIKE"
+        FuncType = "SPIKE"
         If RadioButton1.Checked = True Then
-            XSite = "SPIKE"
+            FuncType = "SPIKE"
         ElseIf RadioButton3.Checked = True Then
-            XSite = "SQUARE"
+            FuncType = "SQUARE"
         ElseIf RadioButton4.Checked = True Then
-            XSite = "STEP"
+            FuncType = "STEP"
         ElseIf RadioButton2.Checked = True Then
-            XSite = "COS"
+            FuncType = "COS"
         ElseIf RadioButton5.Checked = True Then
-            XSite = "BURST"
+            FuncType = "BURST"
         ElseIf RadioButton6.Checked = True Then
-            XSite = "EXT"
+            FuncType = "EXT"
         ElseIf RadioButton10.Checked = True Then
-            XSite = "EXPSIN"
+            FuncType = "EXPSIN"
         ElseIf RadioButton11.Checked = True Then
-            XSite = "GAUSIANSIN"
+            FuncType = "GAUSIANSIN"
         ElseIf RadioButton12.Checked = True Then
-            XSite = "CHIRPSIN"
+            FuncType = "CHIRPSIN"
         ElseIf RadioButton13.Checked = True Then
-            XSite = "CHIRPSQR"
+            FuncType = "CHIRPSQR"
         End If
 
         'clear X(i)
@@ -907,7 +907,7 @@ Partial Public Class Form1
 
         'Initial Excitation.
         duration = Val(TextBox25.Text) * NoOfDataOfOneWave
-        Call FuncGenerate(XSite, duration, fs, Bandwidth, 0, 0, 0, XX, NoOfDataOfOneWave)
+        Call FuncGenerate(FuncType, duration, fs, Bandwidth, 0, 0, 0, XX, NoOfDataOfOneWave)
 
         S_NX = Val(TextBox24.Text)
         If S_NX <> 0 Then
@@ -920,20 +920,20 @@ Partial Public Class Form1
             i = 32767
 
             Do
-                XCR2 = 0.0
+                Sum = 0.0
                 For k = 0 To S_NX Step 1
                     If i - k >= 0 Then
-                        XCR2 = XCR2 + XX(i - k)
+                        Sum = Sum + XX(i - k)
                     End If
                 Next k
 
-                XX(i) = XCR2 / S_NX
+                XX(i) = Sum / S_NX
                 i = i - 1
             Loop Until i < 0
         End If
-        sFuncType = XSite
-        XSite = "Source=" + XSite                   'Title
-        If CheckBox5.Checked = True Then XSite = ""
+        sFuncType = FuncType
+        FuncType = "Source=" + FuncType                   'Title
+        If CheckBox5.Checked = True Then FuncType = ""
         ' S_min and S_max are kept so that CalcZoCo can draw its result on the source's scale.
         Call calcMaxMin(XX, 32768, Max, Min)
         S_min = Min
@@ -946,7 +946,7 @@ Partial Public Class Form1
         End If
         '
         If (Max <> 0) Or (Min <> 0) Then
-            DrawData(PictureBox1, XX, 0, NoOfDataOfOneWave * fo, NoOfDataOfOneWave, Color.Black, Max, Min, XSite, 0, LargeScalePitch, Color.LightGray)
+            DrawData(PictureBox1, XX, 0, NoOfDataOfOneWave * fo, NoOfDataOfOneWave, Color.Black, Max, Min, FuncType, 0, LargeScalePitch, Color.LightGray)
         End If
     End Sub
 #End Region

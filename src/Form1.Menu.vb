@@ -465,7 +465,7 @@ L0:
             TextBox26.Text = Str(-10 + Val(TextBox26.Text))
         End If
         ' The range is 3 to 30 in all three TextBox26 handlers. TextChanged also copies the value
-        ' to nnx before recalculating.
+        ' to NoOfRepeat before recalculating.
         If Val(TextBox26.Text) < 3 Then TextBox26.Text = "3"
         If Val(TextBox26.Text) > 30 Then TextBox26.Text = "30"
     End Sub
@@ -478,9 +478,9 @@ L0:
 
     Private Sub TextBox26_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox26.TextChanged
         If bStartUpFlg Then Exit Sub
-        nnx = Val(TextBox26.Text)
-        If nnx > 30 Then nnx = 30 : TextBox26.Text = "30"
-        If nnx < 3 Then nnx = 3 : TextBox26.Text = "3"
+        NoOfRepeat = Val(TextBox26.Text)
+        If NoOfRepeat > 30 Then NoOfRepeat = 30 : TextBox26.Text = "30"
+        If NoOfRepeat < 3 Then NoOfRepeat = 3 : TextBox26.Text = "3"
 
         Me.Refresh()
         CalcAndDisp()

@@ -12,7 +12,7 @@ Partial Public Class Form1
 
 #Region "データ収容"
 
-    Dim nnx As Integer                 'IF Frequency
+    Dim NoOfRepeat As Integer          'No of Repeat (TextBox26)
     Dim NoOfDataOfOneWave As Double    'An wave/Samplingtime
 
     Dim sFuncType As String
@@ -101,7 +101,7 @@ Partial Public Class Form1
         'OutPut:            XDI(i) displacement at the interface
         '                         between the delay line and the couplant.
         '
-        'Variables:         n0  = nnx
+        'Variables:         n0  = NoOfRepeat
         '                   Tpg = total_attenuation_for_couplant
         '                   aa3 = (Zd - Zc) / (Zd + Zc)
         '                   bb3 = (Zdp - Zc) / (Zdp + Zc)
@@ -203,14 +203,15 @@ Partial Public Class Form1
         For n = 0 To 32767
             XDI(n) = 0
         Next n
-        ' Taps reach back Tpg * nnx samples, which is nnx / 2 round trips: nnx = 6 sums three
-        ' round trips of echoes. nnx = 0 keeps only the direct tap at k = 0.
-        n0 = nnx
+        ' Taps reach back Tpg * NoOfRepeat samples, which is NoOfRepeat / 2 round trips:
+        ' NoOfRepeat = 6 sums three round trips of echoes. NoOfRepeat = 0 keeps only the direct tap
+        ' at k = 0.
+        n0 = NoOfRepeat
         For n = 0 To (NoOfDataOfOneWave * fo) - 1 Step 1 '
             xxx = 0
-            ' Sums Tpg * nnx + 1 taps behind sample n, so Tpg = 25 and nnx = 4 gives 101 taps. One
-            ' of RadioButton7, 8 or 9 must be checked. Otherwise Tpg stays 0 and the \ by 2 * Tpg
-            ' throws on the very first tap.
+            ' Sums Tpg * NoOfRepeat + 1 taps behind sample n, so Tpg = 25 and NoOfRepeat = 4 gives
+            ' 101 taps. One of RadioButton7, 8 or 9 must be checked. Otherwise Tpg stays 0 and the
+            ' \ by 2 * Tpg throws on the very first tap.
             For k = 0 To -total_attenuation_for_couplant * n0 Step -1 'TOP_Down
                 m = k + n
                 If m >= 0 Then
@@ -310,7 +311,7 @@ Partial Public Class Form1
         'Variables:    
         '               Sampling frequency = TextBox17.Text
         '               Center Frequency  = TextBox15.Text
-        '               n0  = nnx
+        '               n0  = NoOfRepeat
         '               Tpg = total_attenuation_for_couplant
         '               aa3 = (ZD - Zc) / (ZD + Zc)
         '               bb3 = (Zdp - Zc) / (Zdp + Zc)
@@ -397,7 +398,7 @@ Partial Public Class Form1
         For n = 0 To 32767
             XCO(n) = 0
         Next n
-        n0 = nnx
+        n0 = NoOfRepeat
         For n = 0 To (NoOfDataOfOneWave * fo) - 1 Step 1
             xxx = 0
             For k = 0 To -total_attenuation_for_couplant * n0 Step -1
@@ -459,7 +460,7 @@ Partial Public Class Form1
         'Variables:    
         '               Sampling frequency = TextBox17.Text
         '               Center Frequency  = TextBox15.Text
-        '               n0  = nnx
+        '               n0  = NoOfRepeat
         '               Tpg = total_attenuation_for_couplant
         '               aa3 = (Zc - Zdp) / (Zc + Zdp)
         '               bb3 = (Zl - Zdp) / (Zdp + Zl)
@@ -540,7 +541,7 @@ Partial Public Class Form1
         For n = 0 To 32767
             XDO(n) = 0
         Next n
-        n0 = nnx
+        n0 = NoOfRepeat
         For n = 0 To (NoOfDataOfOneWave * fo) - 1 Step 1
 
             xxx = 0
@@ -599,7 +600,7 @@ Partial Public Class Form1
         'Variables:    
         '               Sampling frequency = TextBox17.Text
         '               Center Frequency  = TextBox15.Text
-        '               n0  = nnx
+        '               n0  = NoOfRepeat
         '               aa3 = (Roc - Zl) / (Roc + Zl)
         '               bb3 = (ZD - Zl) / (ZD + Zl)
         '               bb1 = 2 * ZD / (ZD + Zl)
@@ -687,7 +688,7 @@ Partial Public Class Form1
                 End If
             Next n
         Else
-            n0 = nnx
+            n0 = NoOfRepeat
             For n = 0 To NoOfDataOfOneWave * fo - 1 Step 1
                 xxx = 0
                 For k = 0 To -total_attenuation_for_couplant * n0 Step -1 'TOP_Down

@@ -13,7 +13,7 @@ Partial Public Class Form1
         XCI = New Double(32767) {} : XDI = New Double(32767) {} : XXI = New Double(32767) {}
         XII = New Double(32767) {} : XAI = New Double(32767) {} : XEXT = New Double(32767) {}
         NoOfDataOfOneWave = 64
-        nnx = Val(TextBox26.Text)
+        NoOfRepeat = Val(TextBox26.Text)
     End Sub
 
     ''' <summary>
@@ -550,12 +550,12 @@ Partial Public Class Form1
                 Work1(i) = XXI(i)
             Next i
         Else
-            j = nnx
+            j = NoOfRepeat
             For i = 0 To NoOfDataOfOneWave * q - 1
                 flushT = 0
-                ' Every lag from 0 to KnMEx*nnx samples contributes, not only the echo instants,
-                ' so the kernel is a decaying staircase. Lags that reach before index 0 are
-                ' skipped.
+                ' Every lag from 0 to KnMEx*NoOfRepeat samples contributes, not only the echo
+                ' instants, so the kernel is a decaying staircase. Lags that reach before index 0
+                ' are skipped.
                 For B_ = 0 To -KnMEx * j Step -1
                     C = B_ + i
                     If C >= 0 Then
@@ -669,7 +669,7 @@ Partial Public Class Form1
         For i = 0 To 32767
             XXI(i) = 0
         Next i
-        j = nnx
+        j = NoOfRepeat
 
         For i = 0 To NoOfDataOfOneWave * q - 1
             flushT = 0

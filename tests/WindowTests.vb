@@ -8,7 +8,7 @@ Public Class WindowTests
     Public Sub Start_TitlesTheWindowAndComputesTheChainWithAutoGain()
         Using f = Shown()
             Assert.EndsWith("送信から受信まで  (C)Contoso Acoustics Inc.", f.Text)
-            Assert.Equal(16, Field(f, "nnx"))
+            Assert.Equal(16, Field(f, "NoOfRepeat"))
             Assert.Contains(Stage(f, "XAI"), Function(v) v <> 0)
             ' Each gain is the previous stage's peak over this stage's peak.
             Dim peak = Function(name As String) Stage(f, name, 32768).Max(Function(v) Math.Abs(v))
@@ -74,11 +74,11 @@ Public Class WindowTests
     Public Sub ParameterFields_ClampStepAndRecalculate()
         Using f = Shown()
             f.TextBox26.Text = "50"
-            Assert.Equal({"30", "30"}, {f.TextBox26.Text, CStr(Field(f, "nnx"))})
+            Assert.Equal({"30", "30"}, {f.TextBox26.Text, CStr(Field(f, "NoOfRepeat"))})
             f.TextBox26.Text = ""
-            Assert.Equal({"3", "3"}, {f.TextBox26.Text, CStr(Field(f, "nnx"))})
+            Assert.Equal({"3", "3"}, {f.TextBox26.Text, CStr(Field(f, "NoOfRepeat"))})
             KeyUp(f.TextBox26, Keys.PageUp)
-            Assert.Equal(13, Field(f, "nnx"))
+            Assert.Equal(13, Field(f, "NoOfRepeat"))
 
             Wheel(f.TextBox14, 1)
             Assert.Equal("11.000", f.TextBox14.Text)

@@ -93,7 +93,7 @@ Partial Public Class Form1
         '       Zd          = TextBox11.Text
         '       Zdp         = TextBox5.Text or TextBox11.Text
         '       Zc          = TextBox8.Text or TextBox11.Text
-        '       Attenuation = TextBox7.Text or TextBox30.Text (spike)
+        '       Thickness   = TextBox7.Text or TextBox30.Text (spike)
         '       Sampling frequency = TextBox17.Text
         '       fo          = TextBox15.Text
         '       Normalize Gain = TextBox23.Text
@@ -102,7 +102,7 @@ Partial Public Class Form1
         '                         between the delay line and the couplant.
         '
         'Variables:         n0  = NoOfRepeat
-        '                   Tpg = total_attenuation_for_couplant
+        '                   Tpg = Thickness * NoOfDataOfOneWave
         '                   aa3 = (Zd - Zc) / (Zd + Zc)
         '                   bb3 = (Zdp - Zc) / (Zdp + Zc)
         '                   bb1 = 2 * Zdp / (Zdp + Zc)
@@ -136,7 +136,7 @@ Partial Public Class Form1
         If CheckBox5.Checked = True Then GraphTitle = ""
 
 
-        Dim total_attenuation_for_couplant As Double   '1往復で消費される量
+        Dim Tpg As Double   '層の厚さ（サンプル数）
 
 
         Dim Roc As Double
@@ -162,21 +162,21 @@ Partial Public Class Form1
             Zdp = Val(TextBox5.Text)
             Zc = Val(TextBox8.Text)
             If CheckBox8.Checked Then
-                ' Converts the attenuation setting from waves to samples: 2.5 * 10 samples per
+                ' Converts the thickness setting from waves to samples: 2.5 * 10 samples per
                 ' wave gives Tpg = 25, so one round trip spans 50 samples. CheckBox8 switches the
                 ' source to TextBox30 only in this stage.
-                total_attenuation_for_couplant = Val(TextBox30.Text) * NoOfDataOfOneWave
+                Tpg = Val(TextBox30.Text) * NoOfDataOfOneWave
             Else
-                total_attenuation_for_couplant = Val(TextBox7.Text) * NoOfDataOfOneWave
+                Tpg = Val(TextBox7.Text) * NoOfDataOfOneWave
             End If
         ElseIf RadioButton8.Checked Then
             Zdp = Val(TextBox5.Text)
             Zc = Val(TextBox11.Text)
-            total_attenuation_for_couplant = 1.0
+            Tpg = 1.0
         ElseIf RadioButton9.Checked Then
             Zdp = Val(TextBox11.Text)
             Zc = Val(TextBox11.Text)
-            total_attenuation_for_couplant = 1.0
+            Tpg = 1.0
         End If
 
         fs = Val(TextBox17.Text)        'fs sampling frequency.  MHz
@@ -212,15 +212,15 @@ Partial Public Class Form1
             ' Sums Tpg * NoOfRepeat + 1 taps behind sample n, so Tpg = 25 and NoOfRepeat = 4 gives
             ' 101 taps. One of RadioButton7, 8 or 9 must be checked. Otherwise Tpg stays 0 and the
             ' \ by 2 * Tpg throws on the very first tap.
-            For k = 0 To -total_attenuation_for_couplant * n0 Step -1 'TOP_Down
+            For k = 0 To -Tpg * n0 Step -1 'TOP_Down
                 m = k + n
                 If m >= 0 Then
                     ' j counts the whole round trips of 2 * Tpg samples that lie behind sample n.
                     ' The Mod test picks the later half of each round trip, which carries one
                     ' extra aa3 factor. With Tpg = 10: k = -5 gives weight 1, k = -15 gives aa3,
                     ' and k = -25 gives aa3 * bb3.
-                    j = (-k) \ (2 * total_attenuation_for_couplant)
-                    If -k Mod (2 * total_attenuation_for_couplant) > total_attenuation_for_couplant Then
+                    j = (-k) \ (2 * Tpg)
+                    If -k Mod (2 * Tpg) > Tpg Then
                         xxx = xxx + XCI(m) * aa3 * (aa3 * bb3) ^ (j)
                     Else
                         xxx = xxx + XCI(m) * (aa3 * bb3) ^ (j)
@@ -305,14 +305,14 @@ Partial Public Class Form1
         '       ZD          = TextBox11.Text
         '       Zdp         = TextBox5.Text or TextBox11.Text
         '       Zc          = TextBox8.Text or TextBox11.Text
-        '       Attenuation = TextBox7.Text (spike)
+        '       Thickness   = TextBox7.Text (spike)
         '       Normalize Gain = TextBox23.Text
         '
         'Variables:    
         '               Sampling frequency = TextBox17.Text
         '               Center Frequency  = TextBox15.Text
         '               n0  = NoOfRepeat
-        '               Tpg = total_attenuation_for_couplant
+        '               Tpg = Thickness * NoOfDataOfOneWave
         '               aa3 = (ZD - Zc) / (ZD + Zc)
         '               bb3 = (Zdp - Zc) / (Zdp + Zc)
         '               bb1 = 2 * ZD / (ZD + Zc)
@@ -345,7 +345,7 @@ Partial Public Class Form1
         GraphTitle = "Output from Couplant"
 
         If CheckBox5.Checked = True Then GraphTitle = ""
-        Dim total_attenuation_for_couplant As Double
+        Dim Tpg As Double
 
         Dim Roc As Double
         Dim Zl As Double
@@ -369,15 +369,15 @@ Partial Public Class Form1
             Zdp = Val(TextBox5.Text)
             Zc = Val(TextBox8.Text)
             ' Only TextBox7 is read here; CheckBox8 and TextBox30 are not consulted.
-            total_attenuation_for_couplant = Val(TextBox7.Text) * NoOfDataOfOneWave
+            Tpg = Val(TextBox7.Text) * NoOfDataOfOneWave
         ElseIf RadioButton8.Checked Then
             Zdp = Val(TextBox5.Text)
             Zc = Val(TextBox11.Text)
-            total_attenuation_for_couplant = 1.0
+            Tpg = 1.0
         ElseIf RadioButton9.Checked Then
             Zdp = Val(TextBox11.Text)
             Zc = Val(TextBox11.Text)
-            total_attenuation_for_couplant = 1.0
+            Tpg = 1.0
         End If
         fs = Val(TextBox17.Text)        'fs sampling frequency.  MHz
         fo = Val(TextBox15.Text)        'fo Center frequency.  MHz
@@ -401,11 +401,11 @@ Partial Public Class Form1
         n0 = NoOfRepeat
         For n = 0 To (NoOfDataOfOneWave * fo) - 1 Step 1
             xxx = 0
-            For k = 0 To -total_attenuation_for_couplant * n0 Step -1
+            For k = 0 To -Tpg * n0 Step -1
                 m = k + n
                 If m >= 0 Then
-                    j = (-k) \ (2 * total_attenuation_for_couplant)
-                    If -k Mod (2 * total_attenuation_for_couplant) > total_attenuation_for_couplant Then
+                    j = (-k) \ (2 * Tpg)
+                    If -k Mod (2 * Tpg) > Tpg Then
                         xxx = xxx + XDO(m) * bb3 * (bb3 * aa3) ^ j
                     Else
                         xxx = xxx + XDO(m) * (bb3 * aa3) ^ j
@@ -454,14 +454,14 @@ Partial Public Class Form1
         '       Zl          = TextBox2.Text
         '       Zdp         = TextBox5.Text or TextBox11.Text
         '       Zc          = TextBox8.Text or TextBox11.Text
-        '       Attenuation = TextBox4.Text
+        '       Thickness   = TextBox4.Text
         '       Normalize Gain = TextBox22.Text
         '
         'Variables:    
         '               Sampling frequency = TextBox17.Text
         '               Center Frequency  = TextBox15.Text
         '               n0  = NoOfRepeat
-        '               Tpg = total_attenuation_for_couplant
+        '               Tpg = Thickness * NoOfDataOfOneWave
         '               aa3 = (Zc - Zdp) / (Zc + Zdp)
         '               bb3 = (Zl - Zdp) / (Zdp + Zl)
         '               bb1 = 2 * Zc / (Zc + Zdp)
@@ -495,7 +495,7 @@ Partial Public Class Form1
         GraphTitle = "Output from Delay"
 
         If CheckBox5.Checked = True Then GraphTitle = ""
-        Dim total_attenuation_for_couplant As Double
+        Dim Tpg As Double
 
         Dim Roc As Double
         Dim Zc As Double
@@ -515,16 +515,16 @@ Partial Public Class Form1
         If RadioButton7.Checked Then ' spike
             Zdp = Val(TextBox5.Text)
             Zc = Val(TextBox8.Text)
-            total_attenuation_for_couplant = Val(TextBox4.Text) * NoOfDataOfOneWave
+            Tpg = Val(TextBox4.Text) * NoOfDataOfOneWave
         ElseIf RadioButton8.Checked Then
             Zdp = Val(TextBox5.Text)
             Zc = Val(TextBox11.Text)
             ' RadioButton8 also reads TextBox4 here, whereas the other stages use 1.0 for it.
-            total_attenuation_for_couplant = Val(TextBox4.Text) * NoOfDataOfOneWave
+            Tpg = Val(TextBox4.Text) * NoOfDataOfOneWave
         ElseIf RadioButton9.Checked Then
             Zdp = Val(TextBox11.Text)
             Zc = Val(TextBox11.Text)
-            total_attenuation_for_couplant = 1.0
+            Tpg = 1.0
         End If
         fs = Val(TextBox17.Text)        'fs sampling frequency.  MHz
         fo = Val(TextBox15.Text)        'fo Center frequency.  MHz
@@ -545,11 +545,11 @@ Partial Public Class Form1
         For n = 0 To (NoOfDataOfOneWave * fo) - 1 Step 1
 
             xxx = 0
-            For k = 0 To -total_attenuation_for_couplant * n0 Step -1
+            For k = 0 To -Tpg * n0 Step -1
                 m = k + n
                 If m >= 0 Then
-                    j = (-k) \ (2 * total_attenuation_for_couplant)
-                    If -k Mod (2 * total_attenuation_for_couplant) > total_attenuation_for_couplant Then
+                    j = (-k) \ (2 * Tpg)
+                    If -k Mod (2 * Tpg) > Tpg Then
                         xxx = xxx + XOP(m) * bb3 * (aa3 * bb3) ^ (j)
                     Else
                         xxx = xxx + XOP(m) * (aa3 * bb3) ^ (j)
@@ -638,7 +638,7 @@ Partial Public Class Form1
         GraphTitle = "X'tal Output Pressure"
 
         If CheckBox5.Checked = True Then GraphTitle = ""
-        Dim total_attenuation_for_couplant As Double
+        Dim Tpg As Double
 
 
         Dim Roc As Double
@@ -666,7 +666,7 @@ Partial Public Class Form1
         bb3 = (ZD - Zl) / (ZD + Zl)     'delay line to crystal.
         bb1 = 2 * ZD / (ZD + Zl)        'delay line to crystal
         ' Tpg always comes from TextBox3, whichever radio button is checked.
-        total_attenuation_for_couplant = Val(TextBox3.Text) * NoOfDataOfOneWave
+        Tpg = Val(TextBox3.Text) * NoOfDataOfOneWave
         For n = 0 To 32767  ' Zero any Data.
             XOP(n) = 0
         Next n
@@ -675,7 +675,7 @@ Partial Public Class Form1
         If CheckBox1.Checked = True Then   'Square
             For n = 0 To NoOfDataOfOneWave * fo - 1
                 xxx = 0
-                For k = -total_attenuation_for_couplant To 0 'TOP_Down
+                For k = -Tpg To 0 'TOP_Down
                     m = k + n
                     If m > 0 Then
                         xxx = xxx + XIP(m)
@@ -691,11 +691,11 @@ Partial Public Class Form1
             n0 = NoOfRepeat
             For n = 0 To NoOfDataOfOneWave * fo - 1 Step 1
                 xxx = 0
-                For k = 0 To -total_attenuation_for_couplant * n0 Step -1 'TOP_Down
+                For k = 0 To -Tpg * n0 Step -1 'TOP_Down
                     m = k + n
                     If m >= 0 Then
-                        j = (-k) \ (2 * total_attenuation_for_couplant)
-                        If -k Mod (2 * total_attenuation_for_couplant) > total_attenuation_for_couplant Then
+                        j = (-k) \ (2 * Tpg)
+                        If -k Mod (2 * Tpg) > Tpg Then
                             ' Here aa3 is the reflection at the Roc / Zl boundary and bb3 the one
                             ' at the ZD / Zl boundary. The pattern matches the other stages, with
                             ' the roles of the two factors swapped.

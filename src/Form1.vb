@@ -487,13 +487,13 @@ Partial Public Class Form1
     End Sub
 
     Sub CalcXtalInternal()
-        Dim flush As Double, KnMEx As Double
+        Dim flush As Double, Tpg As Double
         Dim Max As Double, Min As Double
         Dim q As Integer
         Dim i As Integer, j As Double
         Dim C As Integer
         Dim B_ As Integer
-        Dim GrWidth As Integer, yold As Double
+        Dim GrWidth As Integer, RoundTrips As Double
         Dim TYPE As Integer
         Dim flushT As Double
         Dim GraphTitle As String
@@ -535,9 +535,9 @@ Partial Public Class Form1
         If CheckBox6.Checked = True Then
             ' The delay in samples is a count of waves times samples per wave. For example, 0.5
             ' waves at 64 samples per wave gives 32.
-            KnMEx = Val(TextBox28.Text) * NoOfDataOfOneWave
+            Tpg = Val(TextBox28.Text) * NoOfDataOfOneWave
         Else
-            KnMEx = Val(TextBox3.Text) * NoOfDataOfOneWave
+            Tpg = Val(TextBox3.Text) * NoOfDataOfOneWave
         End If
 
         For i = 0 To 32767
@@ -553,32 +553,32 @@ Partial Public Class Form1
             j = NoOfRepeat
             For i = 0 To NoOfDataOfOneWave * q - 1
                 flushT = 0
-                ' Every lag from 0 to KnMEx*NoOfRepeat samples contributes, not only the echo
+                ' Every lag from 0 to Tpg*NoOfRepeat samples contributes, not only the echo
                 ' instants, so the kernel is a decaying staircase. Lags that reach before index 0
                 ' are skipped.
-                For B_ = 0 To -KnMEx * j Step -1
+                For B_ = 0 To -Tpg * j Step -1
                     C = B_ + i
                     If C >= 0 Then
-                        yold = (-B_) \ (2 * KnMEx)
-                        ' The lag d = -B_ is split into round trips of 2*KnMEx samples. Each full
+                        RoundTrips = (-B_) \ (2 * Tpg)
+                        ' The lag d = -B_ is split into round trips of 2*Tpg samples. Each full
                         ' trip multiplies by w2*w1, and lags in the later half of a trip carry one
-                        ' more w1. For KnMEx=32 and d=100, yold=1 and 100 Mod 64=36>32, so the
+                        ' more w1. For Tpg=32 and d=100, RoundTrips=1 and 100 Mod 64=36>32, so the
                         ' weight is w1*(w2*w1).
-                        Select Case (-B_) Mod (2 * KnMEx) > KnMEx
+                        Select Case (-B_) Mod (2 * Tpg) > Tpg
                             Case False
-                                flushT = flushT + XXI(C) * (w2 * w1) ^ ((yold))
+                                flushT = flushT + XXI(C) * (w2 * w1) ^ ((RoundTrips))
                             Case Else
-                                flushT = flushT + XXI(C) * w1 * (w2 * w1) ^ ((yold))
+                                flushT = flushT + XXI(C) * w1 * (w2 * w1) ^ ((RoundTrips))
                         End Select
                     End If
                 Next
                 Work1(i) = flushT
             Next i
         End If
-        ' Each output sums the KnMEx+1 latest samples of Work1. Work1 is a separate buffer, so the
+        ' Each output sums the Tpg+1 latest samples of Work1. Work1 is a separate buffer, so the
         ' loop direction does not change the result.
         For i = NoOfDataOfOneWave * q - 1 To 0 Step -1
-            For B_ = 0 To KnMEx
+            For B_ = 0 To Tpg
                 C = i - B_
                 If C >= 0 Then
                     XII(i) = XII(i) + Work1(C)
@@ -607,13 +607,13 @@ Partial Public Class Form1
     End Sub
 
     Sub CalcXtalInput()
-        Dim Kn As Integer, KnM As Double, KnMEx As Double
+        Dim Kn As Integer, KnM As Double, Tpg As Double
         Dim Max As Double, Min As Double
         Dim q As Integer
         Dim i As Integer, j As Double
         Dim C As Integer
         Dim B_ As Integer
-        Dim GrWidth As Integer, yold As Double
+        Dim GrWidth As Integer, RoundTrips As Double
         Dim TYPE As Integer, flush As Double
         Dim GraphTitle As String
         Dim GL_Max As Double, GL_Min As Double, CL_Max As Double, CL_Min As Double
@@ -634,23 +634,23 @@ Partial Public Class Form1
             GL_Min = Val(TextBox5.Text)
             CL_Min = Val(TextBox8.Text)
             If CheckBox7.Checked = True Then
-                KnMEx = Val(TextBox29.Text) * NoOfDataOfOneWave
+                Tpg = Val(TextBox29.Text) * NoOfDataOfOneWave
             Else
-                KnMEx = Val(TextBox4.Text) * NoOfDataOfOneWave
+                Tpg = Val(TextBox4.Text) * NoOfDataOfOneWave
             End If
         ElseIf RadioButton8.Checked Then
             GL_Min = Val(TextBox5.Text)
             CL_Min = Val(TextBox11.Text)
             If CheckBox7.Checked = True Then
-                KnMEx = Val(TextBox29.Text) * NoOfDataOfOneWave
+                Tpg = Val(TextBox29.Text) * NoOfDataOfOneWave
             Else
-                KnMEx = Val(TextBox4.Text) * NoOfDataOfOneWave
+                Tpg = Val(TextBox4.Text) * NoOfDataOfOneWave
             End If
         ElseIf RadioButton9.Checked Then
             GL_Min = Val(TextBox11.Text)
             CL_Min = Val(TextBox11.Text)
             ' RadioButton9 fixes the delay at one sample.
-            KnMEx = 1
+            Tpg = 1
         End If
 
 
@@ -673,18 +673,18 @@ Partial Public Class Form1
 
         For i = 0 To NoOfDataOfOneWave * q - 1
             flushT = 0
-            For B_ = 0 To -KnMEx * j Step -1
+            For B_ = 0 To -Tpg * j Step -1
                 C = B_ + i
                 If C >= 0 Then
-                    yold = (-B_) \ (2 * KnMEx)
+                    RoundTrips = (-B_) \ (2 * Tpg)
                     ' The round-trip weighting matches CalcXtalInternal, but here the later half
                     ' of a trip adds w1 alone. With RadioButton9 and a nonzero TextBox11, w1 is 0
-                    ' and KnMEx is 1, so only lags 0 and 1 keep weight 1 and all longer lags
+                    ' and Tpg is 1, so only lags 0 and 1 keep weight 1 and all longer lags
                     ' vanish.
-                    If (-B_) Mod (2 * KnMEx) > KnMEx Then
-                        flushT = flushT + XDI(C) * w1 * (w1 * w2) ^ ((yold))
+                    If (-B_) Mod (2 * Tpg) > Tpg Then
+                        flushT = flushT + XDI(C) * w1 * (w1 * w2) ^ ((RoundTrips))
                     Else
-                        flushT = flushT + XDI(C) * (w1 * w2) ^ ((yold))
+                        flushT = flushT + XDI(C) * (w1 * w2) ^ ((RoundTrips))
                     End If
                 End If
             Next

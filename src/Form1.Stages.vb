@@ -870,7 +870,6 @@ Partial Public Class Form1
         Dim fo As Double
         Dim Bandwidth As Double
         Dim FuncType As String
-        Dim TEMP() As Double = New Double(32768) {}
 
         FuncType = "SPIKE"
         If RadioButton1.Checked = True Then

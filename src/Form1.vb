@@ -82,7 +82,6 @@ Partial Public Class Form1
         Dim Max As Double
         Dim Min As Double
         Dim WorkMax As Double
-        Dim WorkMin As Double
 
         Dim NNN As Integer
 
@@ -487,14 +486,13 @@ Partial Public Class Form1
     End Sub
 
     Sub CalcXtalInternal()
-        Dim flush As Double, Tpg As Double
+        Dim Tpg As Double
         Dim Max As Double, Min As Double
         Dim q As Integer
         Dim i As Integer, j As Double
         Dim C As Integer
         Dim B_ As Integer
         Dim GrWidth As Integer, RoundTrips As Double
-        Dim TYPE As Integer
         Dim flushT As Double
         Dim GraphTitle As String
         Dim GL_Max As Double, GL_Min As Double, CL_Max As Double, CL_Min As Double
@@ -607,18 +605,18 @@ Partial Public Class Form1
     End Sub
 
     Sub CalcXtalInput()
-        Dim Kn As Integer, KnM As Double, Tpg As Double
+        Dim Tpg As Double
         Dim Max As Double, Min As Double
         Dim q As Integer
         Dim i As Integer, j As Double
         Dim C As Integer
         Dim B_ As Integer
         Dim GrWidth As Integer, RoundTrips As Double
-        Dim TYPE As Integer, flush As Double
+        Dim flush As Double
         Dim GraphTitle As String
         Dim GL_Max As Double, GL_Min As Double, CL_Max As Double, CL_Min As Double
         Dim CS_Max As Double
-        Dim w1 As Double, w4 As Double, w3 As Double, flushT As Double, SS As Double
+        Dim w1 As Double, w3 As Double, flushT As Double
         Dim w2 As Double
 
         GraphTitle = "Input from Delay"

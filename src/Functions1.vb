@@ -50,7 +50,7 @@ Module Functions1
     ''' </summary>
     Public Sub DrawData(ByRef pic As System.Windows.Forms.PictureBox, ByRef x() As Double, ByVal S As Integer, ByVal N As Integer, ByVal M As Integer, ByVal cl As Color, ByVal max As Double, ByVal min As Double, ByVal GraphLabel As String)
         Dim c As New Graph(pic, 0, N - 1, min, max, 20, 20)
-        Dim k, k2, k3 As Integer
+        Dim k As Integer
         Dim dt As Double
         ' M/4 is rounded back to Integer, e.g. M = 64 gives a tick every 16 samples. M must be at
         ' least 3, or the quarter is 0 and N / M fails.
@@ -80,7 +80,7 @@ Module Functions1
     Public Sub DrawData(ByRef pic As System.Windows.Forms.PictureBox, ByRef x() As Double, ByVal S As Integer, ByVal N As Integer, ByVal M As Integer, ByVal cl As Color, ByVal max As Double, ByVal min As Double, ByVal GraphLabel As String, ByVal NS As Integer, ByVal NN As Integer, ByVal cnn As Color)
         'ピッチあたりの目盛り描画対応
         Dim c As New Graph(pic, 0, N - 1, min, max, 20, 20)
-        Dim k, k2, k3 As Integer
+        Dim k As Integer
         Dim dt As Double
         M = M / 4
         c.Axis(0, N - 1, min, max, Color.DarkGray, CInt(1), "T")

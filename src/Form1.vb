@@ -612,7 +612,7 @@ Partial Public Class Form1
         Dim C As Integer
         Dim B_ As Integer
         Dim GrWidth As Integer, RoundTrips As Double
-        Dim flush As Double
+        Dim Gx1 As Double
         Dim GraphTitle As String
         Dim GL_Max As Double, GL_Min As Double, CL_Max As Double, CL_Min As Double
         Dim CS_Max As Double
@@ -654,7 +654,7 @@ Partial Public Class Form1
 
         GrWidth = Val(TextBox17.Text)
         q = Val(TextBox15.Text)
-        flush = Val(TextBox23.Text)
+        Gx1 = Val(TextBox23.Text)
 
         ' w1 and w2 have the reflection-coefficient form (Z2-Z1)/(Z2+Z1), and w3 has the
         ' transmission form 2*Z2/(Z1+Z2), so w3 = 1 + w2. With CL_Max=10 and GL_Min=30, w2=-0.5
@@ -686,7 +686,7 @@ Partial Public Class Form1
                     End If
                 End If
             Next
-            XXI(i) = flushT * flush * w3
+            XXI(i) = flushT * Gx1 * w3
         Next i
 
         If CheckBox2.Checked Then

@@ -18,19 +18,19 @@ Partial Public Class Form1
             TP = TP + e.Delta / (120.0# * 10000.0#)
             ' CLng rounds to the nearest whole step (halves to even), so typed values snap onto
             ' the step grid.
-            TP = (CLng(10000.0# * TP) \ 1) * 0.0001
+            TP = CLng(10000.0# * TP) * 0.0001
         ElseIf Math.Abs(TP) <= 0.07 Then
             TP = TP + e.Delta / (120.0# * 1000.0#)
-            TP = (CLng(1000.0# * TP) \ 1) * 0.001
+            TP = CLng(1000.0# * TP) * 0.001
         ElseIf Math.Abs(TP) <= 0.7 Then
             TP = TP + e.Delta / (120.0# * 100.0#)
-            TP = (CLng(100.0# * TP) \ 1) * 0.01
+            TP = CLng(100.0# * TP) * 0.01
         ElseIf Math.Abs(TP) <= 7.0# Then
             TP = TP + e.Delta / (120.0# * 10.0#)
-            TP = (CLng(10.0# * TP) \ 1) * 0.1
+            TP = CLng(10.0# * TP) * 0.1
         ElseIf Math.Abs(TP) <= 70.0# Then
             TP = TP + e.Delta / (120.0#)
-            TP = CLng(TP) \ 1 * 1
+            TP = CLng(TP)
         ElseIf Math.Abs(TP) <= 700 Then
             TP = TP + e.Delta / (12.0#)
             TP = (CLng(TP) \ 10) * 10
@@ -95,7 +95,7 @@ Partial Public Class Form1
         ' 0 and 99.9 and shown with one decimal.
         If Math.Abs(TP) <= 30.0# Then
             TP = TP + e.Delta / (120.0#)
-            TP = CLng(TP) \ 1 * 1
+            TP = CLng(TP)
         ElseIf Math.Abs(TP) <= 300 Then
             TP = TP + e.Delta / (12.0#)
             TP = (CLng(TP) \ 10) * 10
@@ -176,7 +176,7 @@ Partial Public Class Form1
             TP = TP + e.Delta / (12.0# * 100.0#)
         ElseIf Math.Abs(TP) <= 30.0# Then
             TP = TP + e.Delta / (120.0#)
-            TP = CLng(TP) \ 1 * 1
+            TP = CLng(TP)
         ElseIf Math.Abs(TP) <= 300 Then
             TP = TP + e.Delta / (12.0#)
             TP = (CLng(TP) \ 10) * 10
@@ -534,7 +534,7 @@ L0:
         Dim TP As Double = Val(TextBox27.Text)
         If Math.Abs(TP) <= 30.0# Then
             TP = TP + e.Delta / (120.0#)
-            TP = CLng(TP) \ 1 * 1
+            TP = CLng(TP)
         ElseIf Math.Abs(TP) <= 300 Then
             TP = TP + e.Delta / (12.0#)
             TP = (CLng(TP) \ 10) * 10

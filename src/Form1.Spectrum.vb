@@ -23,7 +23,7 @@ Partial Public Class Form1
             dMem = dMem + (e.Delta / 120)
             ' In this range the value is rounded to a whole number, so 12.30 moved up one notch
             ' gives 13.30 and then 13.00.
-            dMem = dMem \ 1 * 1
+            dMem = CLng(dMem)
         ElseIf Math.Abs(dMem) <= 300 Then
             dMem = dMem + (e.Delta / 12)
             ' Each notch adds 10, then integer division cuts the value to a multiple of 10: 45.00
@@ -92,7 +92,7 @@ Partial Public Class Form1
             dMem = dMem + (e.Delta / 1200)
         ElseIf Math.Abs(dMem) <= 30 Then
             dMem = dMem + (e.Delta / 120)
-            dMem = dMem \ 1 * 1
+            dMem = CLng(dMem)
         ElseIf Math.Abs(dMem) <= 300 Then
             dMem = dMem + (e.Delta / 12)
             dMem = (dMem \ 10) * 10
@@ -145,7 +145,7 @@ Partial Public Class Form1
             dMem = dMem + (e.Delta / 1200)
         ElseIf Math.Abs(dMem) <= 30 Then
             dMem = dMem + (e.Delta / 120)
-            dMem = dMem \ 1 * 1
+            dMem = CLng(dMem)
         ElseIf Math.Abs(dMem) <= 300 Then
             dMem = dMem + (e.Delta / 12)
             dMem = (dMem \ 10) * 10
@@ -267,7 +267,7 @@ Partial Public Class Form1
         ' Up to 30, each notch moves one whole step, e.g. 4 moved up one notch gives 5.
         If Math.Abs(dMem) <= 30 Then
             dMem = dMem + (e.Delta / 120)
-            dMem = dMem \ 1 * 1
+            dMem = CLng(dMem)
         ElseIf Math.Abs(dMem) <= 300 Then
             dMem = dMem + (e.Delta / 12)
             dMem = (dMem \ 10) * 10
@@ -319,7 +319,7 @@ Partial Public Class Form1
 
         If Math.Abs(dMem) <= 30 Then
             dMem = dMem + (e.Delta / 120)
-            dMem = dMem \ 1 * 1
+            dMem = CLng(dMem)
         ElseIf Math.Abs(dMem) <= 300 Then
             dMem = dMem + (e.Delta / 12)
             dMem = (dMem \ 10) * 10

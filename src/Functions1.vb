@@ -55,24 +55,24 @@ Module Functions1
         ' M/4 is rounded back to Integer, e.g. M = 64 gives a tick every 16 samples. M must be at
         ' least 3, or the quarter is 0 and N / M fails.
         M = M / 4
-        c.Axis(0, N - 1, min, max, Color.DarkGray, CInt(1), "T")
+        c.Axis(0, N - 1, min, max, Color.DarkGray, 1, "T")
 
         For k = 0 To CInt(N / M - 1)
-            c.Line(CDbl(k * M), -(max - min) / 80, CDbl(k * M), (max - min) / 80, Color.Red, 1)
+            c.Line(k * M, -(max - min) / 80, k * M, (max - min) / 80, Color.Red, 1)
         Next
-        c.PutAPoint(0, x(0 + S), cl, CInt(1))
+        c.PutAPoint(0, x(0 + S), cl, 1)
 
         For k = 0 To N - 1
             dt = k
-            c.LineTo(k, x(k + S), cl, CInt(1))
+            c.LineTo(k, x(k + S), cl, 1)
         Next k
 
         ' The orange label sits 30 px down rather than 15, so it stays clear of a label in another
         ' colour at the same corner.
         If cl = Color.Orange Then
-            c.Drawtext(GraphLabel, CDbl(N - 1), 0, cl, CInt(8), "TR", 0, 30)
+            c.Drawtext(GraphLabel, N - 1, 0, cl, 8, "TR", 0, 30)
         Else
-            c.Drawtext(GraphLabel, CDbl(N - 1), 0, cl, CInt(8), "TR", 0, 15)
+            c.Drawtext(GraphLabel, N - 1, 0, cl, 8, "TR", 0, 15)
         End If
 
     End Sub
@@ -83,28 +83,28 @@ Module Functions1
         Dim k As Integer
         Dim dt As Double
         M = M / 4
-        c.Axis(0, N - 1, min, max, Color.DarkGray, CInt(1), "T")
+        c.Axis(0, N - 1, min, max, Color.DarkGray, 1, "T")
 
         ' Every NN-th tick counting from NS is a full-height line in cnn; the others are short red
         ' ticks. With NS = 2 and NN = 4, full lines fall on ticks 2, 6 and 10. NN must not be 0.
         For k = 1 To CInt(N / M - 1)
             If (k - NS) Mod NN = 0 Then
-                c.Line(CDbl(k * M), max, CDbl(k * M), min, cnn, 1)
+                c.Line(k * M, max, k * M, min, cnn, 1)
             Else
-                c.Line(CDbl(k * M), -(max - min) / 80, CDbl(k * M), (max - min) / 80, Color.Red, 1)
+                c.Line(k * M, -(max - min) / 80, k * M, (max - min) / 80, Color.Red, 1)
             End If
         Next
-        c.PutAPoint(0, x(0 + S), cl, CInt(1))
+        c.PutAPoint(0, x(0 + S), cl, 1)
 
         For k = 0 To N - 1
             dt = k
-            c.LineTo(k, x(k + S), cl, CInt(1))
+            c.LineTo(k, x(k + S), cl, 1)
         Next k
 
         If cl = Color.Orange Then
-            c.Drawtext(GraphLabel, CDbl(N - 1), 0, cl, CInt(8), "TR", 0, 30)
+            c.Drawtext(GraphLabel, N - 1, 0, cl, 8, "TR", 0, 30)
         Else
-            c.Drawtext(GraphLabel, CDbl(N - 1), 0, cl, CInt(8), "TR", 0, 15)
+            c.Drawtext(GraphLabel, N - 1, 0, cl, 8, "TR", 0, 15)
         End If
 
     End Sub

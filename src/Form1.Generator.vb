@@ -205,7 +205,7 @@ Partial Public Class Form1
     End Sub
 #End Region
 
-#Region "サウンドデータの調整"
+#Region "入力値の調整"
 
 
     Private Sub TextBox14_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox14.KeyUp
@@ -295,7 +295,7 @@ Partial Public Class Form1
 
 #End Region
 
-#Region "サウンドデータの調整"
+#Region "入力値の調整"
     Private Sub TextBox13_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox13.KeyUp
         If e.KeyCode = Keys.Up Then
             TextBox13.Text = Str(0.01 + Val(TextBox13.Text))
@@ -467,7 +467,7 @@ Partial Public Class Form1
     End Sub
 #End Region
 
-#Region "入力関数 CurOffset"
+#Region "入力関数 τ"
 
     Private Sub TextBox16_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox16.KeyUp
         If e.KeyCode = Keys.Up Then
@@ -567,7 +567,7 @@ Partial Public Class Form1
 
 #End Region
 
-#Region "サウンドデータの調整"
+#Region "入力値の調整"
 
 
     Private Sub TextBox2_MouseWheel(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TextBox2.MouseWheel
@@ -629,7 +629,7 @@ Partial Public Class Form1
     End Sub
 #End Region
 
-#Region "サウンドデータの調整"
+#Region "入力値の調整"
 
 
     Private Sub TextBox5_MouseWheel(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TextBox5.MouseWheel

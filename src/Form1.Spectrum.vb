@@ -1,10 +1,7 @@
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-#Region "フィールド宣言"
-#End Region
-
-#Region "ボリューム"
+#Region "受信振動子の厚さ"
     ''' <summary>
     ''' The wheel step grows with the value so small and large settings both move quickly. One notch
     ''' is normally Delta 120, giving 0.01 per notch up to 0.3, 0.1 up to 3, 1 up to 30, then 10.
@@ -168,7 +165,7 @@ Partial Public Class Form1
     End Sub
 #End Region
 
-#Region "デコードによる処理"
+#Region "受信振動子の厚さの切替"
     ''' <summary>
     ''' The flag is held while the enable state changes so no handler recomputes in between; one
     ''' recompute follows once it is cleared. TextBox29 takes input only while CheckBox7 is checked.
@@ -349,6 +346,4 @@ Partial Public Class Form1
 
 #End Region
 
-#Region "コントロール宣言"
-#End Region
 End Class

@@ -778,7 +778,7 @@ Partial Public Class Form1
         End If
     End Sub
 
-#Region "ラジオボタンは・・・   応答圧送信力 計算"
+#Region "送信源と応答圧の計算"
 
     Public Sub CalcZoCo()
         '**********************************************************************

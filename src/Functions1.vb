@@ -43,7 +43,7 @@ Module Functions1
 
     End Sub
 
-#Region "すでに存在する描画処理を改良して使う"
+#Region "描画"
     ''' <summary>
     ''' Plots x(S) to x(S+N-1), so x needs S+N elements. Small red ticks are drawn on y = 0 every
     ''' M/4 samples.
